@@ -1983,7 +1983,7 @@ Exit6Next:
 
                 ElseIf Send_Str = "failed" Then
                     HistoryListAdd(Send_BoxIndex, "失敗", Date.Now.ToString("yyyy/MM/dd HH:mm:ss"), Send_ListViewItem.SubItems.Item(1).Text, Send_ListViewItem.SubItems.Item(2).Text, CStr(BoxPanel(Send_BoxIndex).Label_SavePath.Tag))
-                    BoxPanel(Send_BoxIndex).Label_ErrSort.Text = "!  " & CStr(BoxPanel(Send_BoxIndex).BoxSetting_ErrHistory.Length \ 4)
+                    BoxPanel(Send_BoxIndex).Label_ErrSort.Text = "!  " & CStr(BoxPanel(Send_BoxIndex).BoxSetting_ErrHistory.Length \ 5)
                     BoxPanel(Send_BoxIndex).Label_ErrSort.ForeColor = Color.Red
                     Send_ListViewItem.Remove()
                     FileAddAllCount -= 1
@@ -2051,7 +2051,7 @@ Exit6Next:
 
                 ElseIf Send_Str = "verifyerr" Then
                     HistoryListAdd(Send_BoxIndex, "ベリファイエラー", Date.Now.ToString("yyyy/MM/dd HH:mm:ss"), Send_ListViewItem.SubItems.Item(1).Text, Send_ListViewItem.SubItems.Item(2).Text, CStr(BoxPanel(Send_BoxIndex).Label_SavePath.Tag))
-                    BoxPanel(Send_BoxIndex).Label_ErrSort.Text = "!  " & CStr(BoxPanel(Send_BoxIndex).BoxSetting_ErrHistory.Length \ 4)
+                    BoxPanel(Send_BoxIndex).Label_ErrSort.Text = "!  " & CStr(BoxPanel(Send_BoxIndex).BoxSetting_ErrHistory.Length \ 5)
                     BoxPanel(Send_BoxIndex).Label_ErrSort.ForeColor = Color.Red
                     Send_ListViewItem.Remove()
                     FileAddAllCount -= 1
@@ -2301,7 +2301,7 @@ Exit6Next:
 
         g.DrawString(StatusStrip2Text, StatusStrip2.Font, SystemBrushes.ControlText, ServiceMsgBoxX, ServiceMsgBoxY + 1, frc)
 
-        StatusStrip2.ResumeLayout()
+        StatusStrip2.ResumeLayout(False)
     End Sub
 
     Private Sub StatusStrip1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles StatusStrip1.Paint
@@ -2340,7 +2340,7 @@ Exit6Next:
 
         g.DrawString(StatusStrip1Text, StatusStrip1.Font, SystemBrushes.ControlText, ServiceMsgBoxX, ServiceMsgBoxY + 1, frc)
 
-        StatusStrip1.ResumeLayout()
+        StatusStrip1.ResumeLayout(False)
     End Sub
 
     Private Function ParStrChange(ByVal Send_Double As Double) As String

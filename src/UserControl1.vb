@@ -270,6 +270,44 @@ Partial Public Class UserControl1
 
     End Sub
 
+    ''' <summary>
+    ''' Queues each path as one waiting item: SubItems(1) is the name StartCopy appends to the
+    ''' destination, SubItems(2) the size ("計算中..." for a folder until GetFolderSize has counted
+    ''' it) and Tag the full source path.
+    ''' </summary>
+    Public Sub ListView1_DragDrop2(ByVal Send_Files() As String)
+        Dim itm As ListViewItem
+
+        For Each Str As String In Send_Files
+            itm = ListView1.Items.Add("□待機中")
+            itm.SubItems.Add(IO.Path.GetFileName(Str))
+            itm.Tag = Str
+            If System.IO.Directory.Exists(Str) Then
+                itm.SubItems.Add("計算中...")
+            Else
+                itm.SubItems.Add(FileSizeGetEx(Str))
+                ' A file added while a run's totals exist joins them, as a sized folder does.
+                If Form1.FileAddAllCount >= 1 Then
+                    Form1.FileAddAllCount += 1
+                    Form1.FileAddAllSize += FileSizeGet(Str)
+                End If
+            End If
+
+            ' Folders are sized one at a time; GetFolderSizeEnd_Change starts the next one.
+            If Form1.BackgroundThred_GetFolderSize Is Nothing AndAlso itm.SubItems(2).Text = "計算中..." Then
+                Form1.BackgroundThred_GetFolderSize_SaveFilePath = Str
+                Form1.BackgroundThred_GetFolderSize_ListViewSubItem = itm.SubItems(2)
+                Form1.BackgroundThred_GetFolderSize = New Threading.Thread(AddressOf Form1.GetFolderSize)
+                Form1.BackgroundThred_GetFolderSize.IsBackground = True
+                Form1.BackgroundThred_GetFolderSize.Start()
+            End If
+        Next
+
+        If Form1.CheckBox1.Checked = True AndAlso Form1.BackgroundThred_Copy Is Nothing Then
+            Form1.StartCopy(0)
+        End If
+    End Sub
+
 
     Private Sub ListView1_DragEnter(sender As Object, e As System.Windows.Forms.DragEventArgs) Handles ListView1.DragEnter
         If e.Data.GetDataPresent(DataFormats.FileDrop) = True Then

@@ -1,0 +1,70 @@
+Imports System.Threading
+
+''' <summary>
+''' Starts the program as a user does (its entry point, on an STA thread of its own, with the
+''' ChainCopy2.ini the test gives in the program's folder) and runs test code on its UI thread.
+''' </summary>
+Public Module App
+    Public ReadOnly ProgramDir As String = Path.GetDirectoryName(GetType(ChainCopy2.Form1).Assembly.Location)
+    Public ReadOnly IniPath As String = Path.Combine(ProgramDir, "ChainCopy2.ini")
+    Public ReadOnly Sjis As Text.Encoding = Text.Encoding.GetEncoding(932)
+    Public Main As ChainCopy2.Form1
+    Private UiThread As Thread
+
+    Public Function Start(Optional ByVal IniLines() As String = Nothing) As ChainCopy2.Form1
+        If IniLines Is Nothing Then
+            File.Delete(IniPath)
+        Else
+            File.WriteAllLines(IniPath, IniLines, Sjis)
+        End If
+        UiThread = New Thread(Sub() GetType(ChainCopy2.Form1).Assembly.EntryPoint.Invoke(Nothing, New Object() {New String() {}}))
+        UiThread.SetApartmentState(ApartmentState.STA)
+        UiThread.Start()
+        Main = WaitForForm(Of ChainCopy2.Form1)()
+        Return Main
+    End Function
+
+    ''' <summary>Closes the main window as its close box does, and waits for the program to end.</summary>
+    Public Sub Quit()
+        OnUi(Sub() Main.Close())
+        Assert.True(UiThread.Join(20000), "the program did not end")
+    End Sub
+
+    Public Sub OnUi(ByVal Work As Action)
+        Main.Invoke(Work)
+    End Sub
+
+    Public Function OnUi(Of T)(ByVal Work As Func(Of T)) As T
+        Return CType(Main.Invoke(Work), T)
+    End Function
+
+    Public Sub WaitFor(ByVal Condition As Func(Of Boolean), Optional ByVal What As String = "the condition", Optional ByVal Seconds As Integer = 30)
+        Dim Limit As Date = Date.Now.AddSeconds(Seconds)
+        Do Until Condition()
+            If Date.Now > Limit Then Throw New TimeoutException("timed out waiting for " & What)
+            Thread.Sleep(50)
+        Loop
+    End Sub
+
+    ''' <summary>Waits until a window of the type is open and shown, and gives it.</summary>
+    Public Function WaitForForm(Of T As Form)() As T
+        Dim Found As T = Nothing
+        WaitFor(Function()
+                    Found = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                    Return Found IsNot Nothing
+                End Function, GetType(T).Name)
+        Return Found
+    End Function
+
+    Public Function NewDir() As String
+        Dim Dir As String = Path.Combine(Path.GetTempPath(), "cc2test", Guid.NewGuid().ToString("N").Substring(0, 8))
+        Directory.CreateDirectory(Dir)
+        Return Dir
+    End Function
+
+    ''' <summary>Drops the paths on a box's list through the list's own drop handler.</summary>
+    Public Sub DropFiles(ByVal Box As ChainCopy2.UserControl1, ByVal ParamArray Paths() As String)
+        Dim e As New DragEventArgs(New DataObject(DataFormats.FileDrop, Paths), 0, 0, 0, DragDropEffects.All, DragDropEffects.All)
+        OnUi(Sub() GetType(ChainCopy2.UserControl1).GetMethod("ListView1_DragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Box, New Object() {Box.ListView1, e}))
+    End Sub
+End Module
