@@ -2329,6 +2329,8 @@ Exit6Next:
 
         g.FillRectangle(SystemBrushes.Control, ServiceMsgBoxX + 1, ServiceMsgBoxY + 1, ServiceMsgBoxW - 2, ServiceMsgBoxH - 2)
 
+        ' A run whose totals fell to 0 (all items skipped, cleared or empty) leaves x / 0: an empty bar.
+        If Double.IsNaN(StatusStrip1Progress) OrElse Double.IsInfinity(StatusStrip1Progress) Then StatusStrip1Progress = 0
         sb = New SolidBrush(Color.FromArgb(125, 135, 206, 250))
         g.FillRectangle(sb, ServiceMsgBoxX + 1, ServiceMsgBoxY + 1, CInt((ServiceMsgBoxW - 2) * StatusStrip1Progress), ServiceMsgBoxH - 2)
         sb.Dispose()

@@ -203,7 +203,6 @@ Public Class Form4
         G.FillPolygon(sb, fullpoint)
         sb.Dispose()
         G.DrawPolygon(Pens.Black, fullpoint)
-        G.Dispose()
 
     End Sub
 

@@ -104,7 +104,6 @@ Partial Public Class UserControl1
         myPen.Dispose()
         myBrush.Dispose()
 
-        G.Dispose()
 
 
     End Sub
@@ -531,6 +530,7 @@ Partial Public Class UserControl1
                     Form1.Form8Result = 0
 
 
+                    Form8.Tag = Me.Tag
                     Form8.ShowDialog(Me)
 
                     ' Result 1 stops the copy, removes the row and deletes the partial target; 2

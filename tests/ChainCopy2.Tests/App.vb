@@ -67,4 +67,44 @@ Public Module App
         Dim e As New DragEventArgs(New DataObject(DataFormats.FileDrop, Paths), 0, 0, 0, DragDropEffects.All, DragDropEffects.All)
         OnUi(Sub() GetType(ChainCopy2.UserControl1).GetMethod("ListView1_DragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Box, New Object() {Box.ListView1, e}))
     End Sub
+
+    ''' <summary>
+    ''' Runs a form's own event handler (private ones too) on the UI thread as a click does. With
+    ''' Modal, it does not wait: the handler opens a dialog that the test then answers.
+    ''' </summary>
+    Public Sub Raise(ByVal Target As Object, ByVal Handler As String, Optional ByVal Modal As Boolean = False)
+        Dim Method = Target.GetType().GetMethod(Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)
+        Dim Work As Action = Sub() Method.Invoke(Target, New Object() {Nothing, EventArgs.Empty})
+        If Modal Then Main.BeginInvoke(Work) Else OnUi(Work)
+    End Sub
+
+    ''' <summary>A 1 x 1 grid whose box copies into Dest, with the given box keys ("DOING=1", ...).</summary>
+    Public Function OneBox(ByVal Dest As String, ByVal ParamArray BoxKeys() As String) As String()
+        Return {"BOX_NUMBER_X=1", "BOX_NUMBER_Y=1", "[00]SAVEPATH=" & Dest}.Concat(BoxKeys.Select(Function(k) "[00]" & k)).ToArray()
+    End Function
+
+    ''' <summary>Turns the start button on and waits until the box's queue is empty.</summary>
+    Public Sub RunQueue(ByVal Box As ChainCopy2.UserControl1)
+        OnUi(Sub() Main.CheckBox1.Checked = True)
+        WaitFor(Function() OnUi(Function() Box.ListView1.Items.Count = 0 AndAlso Main.BackgroundThred_Copy Is Nothing), "the queue to end")
+    End Sub
+
+    Public Function MakeFile(ByVal FullPath As String, ByVal Size As Integer, Optional ByVal Seed As Integer = 1) As Byte()
+        Dim Data(Size - 1) As Byte
+        Dim Rnd As New Random(Seed)
+        Rnd.NextBytes(Data)
+        Directory.CreateDirectory(Path.GetDirectoryName(FullPath))
+        File.WriteAllBytes(FullPath, Data)
+        File.SetLastWriteTime(FullPath, New Date(2015, 3, 4, 5, 6, 7))
+        Return Data
+    End Function
+
+    ''' <summary>The rows of the box's history window, opened with its arrow icon.</summary>
+    Public Function HistoryRows(ByVal Box As ChainCopy2.UserControl1) As String()()
+        Raise(Box, "PictureBox_History_Click", True)
+        Dim History = WaitForForm(Of ChainCopy2.Form7)()
+        Dim Rows = OnUi(Function() History.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray()).ToArray())
+        OnUi(Sub() History.Close())
+        Return Rows
+    End Function
 End Module

@@ -1,0 +1,77 @@
+''' <summary>Jobs 6, 7 and 12: queue on a box, run the chain, see the history.</summary>
+Public Class CopyTests
+    <Fact>
+    Public Sub DroppedFileAndFolderAreCopiedWithTheirTimesAndListedInHistory()
+        Dim Src As String = NewDir(), Dest As String = NewDir()
+        Dim A = MakeFile(Path.Combine(Src, "a.bin"), 700000)
+        Dim B = MakeFile(Path.Combine(Src, "pics", "sub", "b.bin"), 1000, 2)
+        Directory.SetLastWriteTime(Path.Combine(Src, "pics", "sub"), New Date(2016, 1, 2, 3, 4, 5))
+        Dim f = Start(OneBox(Dest))
+        Dim Box = f.BoxPanel(0)
+        DropFiles(Box, Path.Combine(Src, "pics"), Path.Combine(Src, "a.bin"))
+        OnUi(Sub()
+                 Assert.Equal({"□待機中", "a.bin", "700,000"}, Box.ListView1.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
+                 Assert.Equal(Path.Combine(Src, "pics"), Box.ListView1.Items(1).Tag)
+             End Sub)
+        WaitFor(Function() OnUi(Function() Box.ListView1.Items(1).SubItems(2).Text) = "1,000", "the folder size")
+        RunQueue(Box)
+
+        Assert.Equal(A, File.ReadAllBytes(Path.Combine(Dest, "a.bin")))
+        Assert.Equal(B, File.ReadAllBytes(Path.Combine(Dest, "pics", "sub", "b.bin")))
+        Assert.Equal(New Date(2015, 3, 4, 5, 6, 7), File.GetLastWriteTime(Path.Combine(Dest, "a.bin")))
+        Assert.Equal(New Date(2016, 1, 2, 3, 4, 5), Directory.GetLastWriteTime(Path.Combine(Dest, "pics", "sub")))
+        Assert.True(File.Exists(Path.Combine(Src, "a.bin")))
+
+        Dim Rows = HistoryRows(Box)
+        Assert.Equal({"成功", "成功"}, Rows.Select(Function(r) r(0)))
+        Assert.Equal({"pics", "a.bin"}, Rows.Select(Function(r) r(2)))
+        Assert.Equal(Dest, Rows(0)(4))
+        Quit()
+    End Sub
+
+    <Fact>
+    Public Sub MoveBoxRemovesTheSources()
+        Dim Src As String = NewDir(), Dest As String = NewDir()
+        Dim A = MakeFile(Path.Combine(Src, "a.bin"), 300000)
+        MakeFile(Path.Combine(Src, "dir", "b.bin"), 10)
+        Dim f = Start(OneBox(Dest, "DOING=1"))
+        DropFiles(f.BoxPanel(0), Path.Combine(Src, "a.bin"), Path.Combine(Src, "dir"))
+        RunQueue(f.BoxPanel(0))
+        Assert.Equal(A, File.ReadAllBytes(Path.Combine(Dest, "a.bin")))
+        Assert.True(File.Exists(Path.Combine(Dest, "dir", "b.bin")))
+        Assert.False(File.Exists(Path.Combine(Src, "a.bin")))
+        Assert.False(File.Exists(Path.Combine(Src, "dir", "b.bin")))
+        Quit()
+    End Sub
+
+    <Fact>
+    Public Sub DifferentialRunSkipsAnUpToDateFileAndVerifiedCopyKeepsTheBytes()
+        Dim Src As String = NewDir(), Dest As String = NewDir()
+        MakeFile(Path.Combine(Src, "same.bin"), 1000)
+        File.WriteAllBytes(Path.Combine(Dest, "same.bin"), New Byte(999) {})
+        Dim Big = MakeFile(Path.Combine(Src, "big.bin"), 600000, 3)
+        ' Mode 1 copies only when the size differs; big.bin is not there yet.
+        Dim f = Start(OneBox(Dest, "DIFFERENTIAL=1", "VERIFY=1"))
+        DropFiles(f.BoxPanel(0), Path.Combine(Src, "same.bin"), Path.Combine(Src, "big.bin"))
+        RunQueue(f.BoxPanel(0))
+        Assert.Equal(New Byte(999) {}, File.ReadAllBytes(Path.Combine(Dest, "same.bin")))
+        Assert.Equal(Big, File.ReadAllBytes(Path.Combine(Dest, "big.bin")))
+        Assert.Equal({"差分コピースキップ", "成功"}, HistoryRows(f.BoxPanel(0)).Select(Function(r) r(0)))
+        Quit()
+    End Sub
+
+    <Fact>
+    Public Sub SourceGoneBeforeItsTurnFailsAndCountsInHistory()
+        Dim Src As String = NewDir(), Dest As String = NewDir()
+        For Each Name As String In {"1.bin", "2.bin", "3.bin", "4.bin"}
+            MakeFile(Path.Combine(Src, Name), 100)
+        Next
+        Dim f = Start(OneBox(Dest))
+        DropFiles(f.BoxPanel(0), Directory.GetFiles(Src))
+        File.Delete(Path.Combine(Src, "4.bin"))
+        RunQueue(f.BoxPanel(0))
+        Assert.Equal({"失敗", "成功", "成功", "成功"}, HistoryRows(f.BoxPanel(0)).Select(Function(r) r(0)))
+        Assert.Equal("!  4", OnUi(Function() f.BoxPanel(0).Label_ErrSort.Text))
+        Quit()
+    End Sub
+End Class
