@@ -7,4 +7,5 @@ here=$(cd "$(dirname "$0")" && pwd)
 . "$here/stubs/env.sh" "$0"
 out="$here/src/bin/Debug/net48"
 [ -f "$out/ChainCopy2.exe" ] || dotnet build "$here/src/ChainCopy2.vbproj" -nologo -v q
+cp -r "$here/stubs/FastCopy" "$here/stubs/HandBrake" "$out/"
 exec mono "$out/ChainCopy2.exe" "$@"

@@ -111,14 +111,14 @@ Module Module3
     ''' Asks Windows to shut down now.
     ''' </summary>
     Public Sub ShutdownMessage()
-        CommandLineMessage("shutdown.exe", 0, "/s /t 0", False)
+        CommandLineMessage("shutdown.exe", 0, "/s /t 0", True)
     End Sub
 
     ''' <summary>
     ''' Puts Windows to sleep.
     ''' </summary>
     Public Sub SleepMessage()
-        CommandLineMessage("rundll32.exe", 0, "powrprof.dll,SetSuspendState 0,1,0", False)
+        CommandLineMessage("rundll32.exe", 0, "powrprof.dll,SetSuspendState 0,1,0", True)
     End Sub
 
 End Module
