@@ -1407,7 +1407,7 @@ VerifyRetry:
                             drb2 = drb2 & " /to=""" & SaveTempFolderGet & """"
 
                             info = New ProcessStartInfo()
-                            info.FileName = """" & Path_prgFolder & "\FastCopy\FastCopy.exe"""
+                            info.FileName = Path_prgFolder & "\FastCopy\FastCopy.exe"
                             info.Arguments = drb2
                             prc = Process.Start(info)
                             ' The child gets this process's priority class and affinity, so the
@@ -1548,7 +1548,7 @@ VerifyRetry:
                             VideoEncodeText = Replace(VideoEncodeText, "<SAVEPATH>", """" & SaveFileOnly & """", 1, -1, CompareMethod.Binary)
 
                             info2 = New ProcessStartInfo()
-                            info2.FileName = """" & Path_prgFolder & "\HandBrake\HandBrakeCLI.exe"""
+                            info2.FileName = Path_prgFolder & "\HandBrake\HandBrakeCLI.exe"
                             info2.Arguments = VideoEncodeText
                             If CommandLineShow = 0 Then
                                 info2.CreateNoWindow = True

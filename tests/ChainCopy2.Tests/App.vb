@@ -73,8 +73,9 @@ Public Module App
     ''' Modal, it does not wait: the handler opens a dialog that the test then answers.
     ''' </summary>
     Public Sub Raise(ByVal Target As Object, ByVal Handler As String, Optional ByVal Modal As Boolean = False)
-        Dim Method = Target.GetType().GetMethod(Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)
-        Dim Work As Action = Sub() Method.Invoke(Target, New Object() {Nothing, EventArgs.Empty})
+        Dim Method = Target.GetType().GetMethod(Handler, Reflection.BindingFlags.FlattenHierarchy Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)
+        Dim Args() As Object = If(Method.GetParameters().Length = 0, New Object() {}, New Object() {Nothing, EventArgs.Empty})
+        Dim Work As Action = Sub() Method.Invoke(Target, Args)
         If Modal Then Main.BeginInvoke(Work) Else OnUi(Work)
     End Sub
 
@@ -106,5 +107,20 @@ Public Module App
         Dim Rows = OnUi(Function() History.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray()).ToArray())
         OnUi(Sub() History.Close())
         Return Rows
+    End Function
+
+    Public ReadOnly StubsDir As String = Path.GetFullPath(Path.Combine(ProgramDir, "..", "..", "..", "..", "..", "stubs"))
+
+    ''' <summary>Puts a stand-in folder of stubs/ (FastCopy, HandBrake) in the program's folder, or takes it away.</summary>
+    Public Sub PutStub(ByVal Name As String, ByVal Present As Boolean)
+        Dim Target As String = Path.Combine(ProgramDir, Name)
+        If Directory.Exists(Target) Then Directory.Delete(Target, True)
+        If Present Then Process.Start("cp", "-r """ & Path.Combine(StubsDir, Name) & """ """ & ProgramDir & """").WaitForExit()
+    End Sub
+
+    ''' <summary>Opens a dialog through the handler that opens it, and gives the dialog.</summary>
+    Public Function OpenDialog(Of T As Form)(ByVal Owner As Object, ByVal Handler As String) As T
+        Raise(Owner, Handler, True)
+        Return WaitForForm(Of T)()
     End Function
 End Module
