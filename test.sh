@@ -11,7 +11,7 @@ passed=0; failed=0
 tests=$(awk '/^Public Class /{c=$3} /<Fact>/{f=1; next} f && /Public Sub /{sub(/\(.*/, "", $3); print c "." $3; f=0}' "$here"/tests/ChainCopy2.Tests/*.vb)
 for test in $tests; do
     log="$out/$test.log"
-    xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$out/ChainCopy2.Tests.dll" -method "ChainCopy2.Tests.$test" -parallel none -noshadow > "$log" 2>&1 || true
+    timeout 600 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$out/ChainCopy2.Tests.dll" -method "ChainCopy2.Tests.$test" -parallel none -noshadow > "$log" 2>&1 || true
     cat "$log"
     total=$(sed -n 's/.*Total: \([0-9]*\),.*/\1/p' "$log" | tail -1)
     bad=$(sed -n 's/.*Errors: \([0-9]*\), Failed: \([0-9]*\),.*/\1 \2/p' "$log" | tail -1)

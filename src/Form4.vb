@@ -217,9 +217,9 @@ Public Class Form4
         If select_TreeNode Is Nothing = False Then
 
             TreeNodePath = select_TreeNode.Name
-            ' Root nodes have no backslash in their Name, so picking one saves nothing. The window
-            ' closes either way.
-            If InStr(TreeNodePath, "\") <> 0 Then
+            ' Root nodes have no path separator in their Name ("\", or "/" where the system lists
+            ' folders with it), so picking one saves nothing. The window closes either way.
+            If TreeNodePath Like "*[\/]*" Then
 
                 If CheckBox1.Checked = True Then
                     TextBoxSelect = 1

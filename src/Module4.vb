@@ -8,7 +8,7 @@ Module Module4
     Private Declare Function WNetOpenEnum Lib "mpr.dll" Alias "WNetOpenEnumA" (ByVal dwScope As Integer, ByVal dwType As Integer, ByVal dwUsage As Integer, ByRef lpNetResource As NETRESOURCE, ByRef lphEnum As IntPtr) As Integer
     Private Declare Function WNetEnumResource Lib "mpr.dll" Alias "WNetEnumResourceA" (ByVal hEnum As IntPtr, ByRef lpcCount As Integer, ByVal lpBuffer As IntPtr, ByRef lpBufferSize As Integer) As Integer
     Private Declare Function WNetCloseEnum Lib "mpr.dll" Alias "WNetCloseEnum" (ByVal hEnum As IntPtr) As Integer
-    Private Declare Unicode Function NetWkstaGetInfo Lib "netapi32.dll" Alias "NetWkstaGetInfo" (ByVal servername As String, ByVal level As Integer, ByRef bufptr As IntPtr) As Integer
+    Private Declare Function NetWkstaGetInfo Lib "netapi32.dll" Alias "NetWkstaGetInfo" (ByVal servername As IntPtr, ByVal level As Integer, ByRef bufptr As IntPtr) As Integer
     Private Declare Function NetApiBufferFree Lib "netapi32.dll" Alias "NetApiBufferFree" (ByVal Buffer As IntPtr) As Integer
 
     Private Const RESOURCE_GLOBALNET As Integer = 2
@@ -45,7 +45,7 @@ Module Module4
         Dim Buff As IntPtr
         Dim Ret As String = Nothing
 
-        If NetWkstaGetInfo(Nothing, 100, Buff) = 0 Then
+        If NetWkstaGetInfo(IntPtr.Zero, 100, Buff) = 0 Then
             Ret = CType(Marshal.PtrToStructure(Buff, GetType(WKSTA_INFO_100)), WKSTA_INFO_100).wki100_langroup
             NetApiBufferFree(Buff)
         End If

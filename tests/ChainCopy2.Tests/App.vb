@@ -19,6 +19,7 @@ Public Module App
         End If
         UiThread = New Thread(Sub() GetType(ChainCopy2.Form1).Assembly.EntryPoint.Invoke(Nothing, New Object() {New String() {}}))
         UiThread.SetApartmentState(ApartmentState.STA)
+        UiThread.IsBackground = True
         UiThread.Start()
         Main = WaitForForm(Of ChainCopy2.Form1)()
         Return Main

@@ -1,0 +1,100 @@
+''' <summary>Jobs 3, 4 and 5: a box's destination through the folder tree Form4, or a dropped folder.</summary>
+Public Class FolderTreeTests
+    ''' <summary>Clicks a tree node as the user does, through the tree's own click handler.</summary>
+    Private Shared Sub ClickNode(ByVal Tree As ChainCopy2.Form4, ByVal Node As TreeNode)
+        OnUi(Sub()
+                 Tree.TreeView1.SelectedNode = Node
+                 GetType(ChainCopy2.Form4).GetMethod("TreeView1_NodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tree, New Object() {Nothing, Nothing})
+             End Sub)
+    End Sub
+
+    ''' <summary>Answers the InputBox with the given title.</summary>
+    Private Shared Sub AnswerInputBox(ByVal Title As String, ByVal Text As String)
+        Dim Box As Form = Nothing
+        WaitFor(Function()
+                    Box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.Text = Title)
+                    Return Box IsNot Nothing
+                End Function, Title)
+        OnUi(Sub()
+                 Box.Controls.OfType(Of TextBox)().Single().Text = Text
+                 Box.AcceptButton.PerformClick()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub NetworkNodeListsTheComputersAndAComputersShares()
+        Dim Net As String = NewDir()
+        Directory.CreateDirectory(Path.Combine(Net, "PC1", "share1"))
+        Directory.CreateDirectory(Path.Combine(Net, "PC1", "share2"))
+        Directory.CreateDirectory(Path.Combine(Net, "PC2"))
+        Environment.SetEnvironmentVariable("WINSTUB_NETWORK", Net)
+        Dim f = Start(OneBox(NewDir()))
+        Dim Tree = OpenDialog(Of ChainCopy2.Form4)(f.BoxPanel(0), "Label_SavePath_DoubleClick")
+        Dim Network = OnUi(Function() Tree.TreeView1.Nodes(1))
+        ClickNode(Tree, Network)
+        Assert.Equal({"PC1", "PC2"}, OnUi(Function() Network.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).OrderBy(Function(t) t).ToArray()))
+        Dim PC1 = OnUi(Function() Network.Nodes.Cast(Of TreeNode).Single(Function(n) n.Name = "\\PC1"))
+        ClickNode(Tree, PC1)
+        Assert.Equal({"\\PC1\share1", "\\PC1\share2"}, OnUi(Function() PC1.Nodes.Cast(Of TreeNode).Select(Function(n) n.Name).OrderBy(Function(t) t).ToArray()))
+        Assert.Equal("share1", OnUi(Function() PC1.Nodes.Cast(Of TreeNode).Single(Function(n) n.Name = "\\PC1\share1").Text))
+        OnUi(Sub() Tree.Button2.PerformClick())
+        Quit()
+    End Sub
+
+    <Fact>
+    Public Sub TreeOpensOnTheDestinationAndOkSetsAPendingSubfolderMadeRenamedAndDeletedThere()
+        ' A destination as Windows writes it, under the documents folder.
+        Dim Home As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+        Dim Name As String = "cc2tree" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Directory.CreateDirectory(Path.Combine(Home, Name, "dest"))
+        Try
+            Dim f = Start(OneBox(Home & "\" & Name & "\dest"))
+            Dim Tree = OpenDialog(Of ChainCopy2.Form4)(f.BoxPanel(0), "Label_SavePath_DoubleClick")
+            Assert.Equal("コンピューター\マイドキュメント\" & Name & "\dest", OnUi(Function() Tree.TreeView1.SelectedNode.FullPath))
+
+            Raise(Tree.Button3, "PerformClick", True)
+            AnswerInputBox("サブフォルダ名の入力", "new1")
+            WaitFor(Function() OnUi(Function() Tree.TreeView1.SelectedNode.Text) = "new1", "the new subfolder")
+            Assert.Equal({"new1", "サブフォルダ名の変更"}, OnUi(Function() {Tree.TreeView1.SelectedNode.Text, Tree.Button3.Text}))
+            Raise(Tree.Button3, "PerformClick", True)
+            AnswerInputBox("サブフォルダ名の入力", "renamed")
+            WaitFor(Function() OnUi(Function() Tree.TreeView1.SelectedNode.Text) = "renamed", "the rename")
+            Dim Pending = OnUi(Function() Tree.TreeView1.SelectedNode)
+            Dim Dest = OnUi(Function() Pending.Parent)
+            OnUi(Sub() GetType(ChainCopy2.Form4).GetMethod("TreeView1_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tree, New Object() {Tree.TreeView1, New KeyEventArgs(Keys.Delete)}))
+            Assert.Null(OnUi(Function() Pending.TreeView))
+            ClickNode(Tree, Dest)
+
+            Raise(Tree.Button3, "PerformClick", True)
+            AnswerInputBox("サブフォルダ名の入力", "keep")
+            WaitFor(Function() OnUi(Function() Tree.TreeView1.SelectedNode.Text) = "keep", "the second subfolder")
+            OnUi(Sub() Tree.Button1.PerformClick())
+            WaitFor(Function() Tree.IsDisposed, "Form4 to close")
+            Assert.EndsWith(Name & "/dest\keep", OnUi(Function() CStr(f.BoxPanel(0).Label_SavePath.Tag)))
+
+            ' OK on a folder that exists.
+            Tree = OpenDialog(Of ChainCopy2.Form4)(f.BoxPanel(0), "Label_SavePath_DoubleClick")
+            Dim Node As TreeNode = OnUi(Function() Tree.TreeView1.Nodes(0))
+            For Each Text As String In {"マイドキュメント", Name, "dest"}
+                Node = OnUi(Function() Node.Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = Text))
+                ClickNode(Tree, Node)
+            Next
+            OnUi(Sub() Tree.Button1.PerformClick())
+            WaitFor(Function() Tree.IsDisposed, "Form4 to close")
+            Assert.Equal({Path.Combine(Home, Name, "dest"), "dest"}, OnUi(Function() {CStr(f.BoxPanel(0).Label_SavePath.Tag), f.BoxPanel(0).Label_SavePath.Text}))
+            Quit()
+        Finally
+            Directory.Delete(Path.Combine(Home, Name), True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FolderDroppedOnTheLabelBecomesTheDestination()
+        Dim Folder As String = NewDir()
+        Dim f = Start(OneBox(NewDir()))
+        Dim e As New DragEventArgs(New DataObject(DataFormats.FileDrop, {Folder}), 0, 0, 0, DragDropEffects.All, DragDropEffects.All)
+        OnUi(Sub() GetType(ChainCopy2.UserControl1).GetMethod("Label_SavePath_DragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.BoxPanel(0), New Object() {Nothing, e}))
+        Assert.Equal({Folder, Path.GetFileName(Folder)}, OnUi(Function() {CStr(f.BoxPanel(0).Label_SavePath.Tag), f.BoxPanel(0).Label_SavePath.Text}))
+        Quit()
+    End Sub
+End Class
