@@ -124,4 +124,17 @@ Public Module App
         Raise(Owner, Handler, True)
         Return WaitForForm(Of T)()
     End Function
+
+    ''' <summary>Answers the InputBox with the given title.</summary>
+    Public Sub AnswerInputBox(ByVal Title As String, ByVal Text As String)
+        Dim Box As Form = Nothing
+        WaitFor(Function()
+                    Box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.Text = Title)
+                    Return Box IsNot Nothing
+                End Function, Title)
+        OnUi(Sub()
+                 Box.Controls.OfType(Of TextBox)().Single().Text = Text
+                 Box.AcceptButton.PerformClick()
+             End Sub)
+    End Sub
 End Module

@@ -8,19 +8,6 @@ Public Class FolderTreeTests
              End Sub)
     End Sub
 
-    ''' <summary>Answers the InputBox with the given title.</summary>
-    Private Shared Sub AnswerInputBox(ByVal Title As String, ByVal Text As String)
-        Dim Box As Form = Nothing
-        WaitFor(Function()
-                    Box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.Text = Title)
-                    Return Box IsNot Nothing
-                End Function, Title)
-        OnUi(Sub()
-                 Box.Controls.OfType(Of TextBox)().Single().Text = Text
-                 Box.AcceptButton.PerformClick()
-             End Sub)
-    End Sub
-
     <Fact>
     Public Sub NetworkNodeListsTheComputersAndAComputersShares()
         Dim Net As String = NewDir()
