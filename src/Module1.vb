@@ -487,7 +487,7 @@ ErrorCatch:
     End Function
 
     ''' <summary>
-    ''' Reading uses the fixed 256-line INIFileStr. Writing builds the separate INIFileStrEnd list,
+    ''' Reading uses INIFileStr, 256 lines and more as the file needs. Writing builds the separate INIFileStrEnd list,
     ''' so Write does not change what Read returns.
     ''' </summary>
     Public Class INI
@@ -500,9 +500,10 @@ ErrorCatch:
             ' A missing file leaves the lines already loaded in place.
             If IO.File.Exists(Send_FullPath) = False Then Exit Sub
 
-            ' Code page 932 (Shift_JIS). At most 256 lines fit in INIFileStr.
+            ' Code page 932 (Shift_JIS). INIFileStr grows past its 256 lines when the file is longer.
             Dim reader As New System.IO.StreamReader(Send_FullPath, System.Text.Encoding.GetEncoding(932))
             Do While reader.Peek() > -1
+                If i > UBound(INIFileStr) Then ReDim Preserve INIFileStr(i)
                 INIFileStr(i) = reader.ReadLine()
                 i = i + 1
             Loop
@@ -530,7 +531,7 @@ ErrorCatch:
 
             y = Len(Temp_ReadSection)
 
-            For v = 0 To 255
+            For v = 0 To UBound(INIFileStr)
                 OtherTemp = INIFileStr(v)
                 If OtherTemp <> Nothing Then
                     If Left(OtherTemp, y) = Temp_ReadSection Then

@@ -37,6 +37,17 @@ Public Class StartTests
             Assert.Contains(Line, Saved)
         Next
     End Sub
+
+    <Fact>
+    Public Sub ANineBoxGridSavedInMoreThan256LinesStartsAgain()
+        Dim Dest As String = NewDir()
+        Start({"BOX_NUMBER_X=3", "BOX_NUMBER_Y=3", "[08]SAVEPATH=" & Dest})
+        Quit()
+        Assert.True(File.ReadAllLines(IniPath, Sjis).Length > 256)
+        Dim f = Start(File.ReadAllLines(IniPath, Sjis))
+        Assert.Equal({"9", Dest}, OnUi(Function() {CStr(f.BoxPanel.Length), CStr(f.BoxPanel(8).Label_SavePath.Tag)}))
+        Quit()
+    End Sub
 End Class
 
 ''' <summary>Job 1 on a first start: no INI gives each field's own default.</summary>
