@@ -165,9 +165,9 @@ Partial Class Form2
         '
         'TextBox1
         '
-        Me.TextBox1.Location = New System.Drawing.Point(250, 223)
+        Me.TextBox1.Location = New System.Drawing.Point(320, 223)
         Me.TextBox1.Name = "TextBox1"
-        Me.TextBox1.Size = New System.Drawing.Size(300, 24)
+        Me.TextBox1.Size = New System.Drawing.Size(230, 24)
         Me.TextBox1.TabIndex = 3
         '
         'Label5
@@ -198,7 +198,7 @@ Partial Class Form2
         '
         Me.Button_Add.Location = New System.Drawing.Point(250, 189)
         Me.Button_Add.Name = "Button_Add"
-        Me.Button_Add.Size = New System.Drawing.Size(100, 30)
+        Me.Button_Add.Size = New System.Drawing.Size(100, 33)
         Me.Button_Add.TabIndex = 7
         Me.Button_Add.Text = "追加"
         Me.Button_Add.UseVisualStyleBackColor = True
@@ -207,7 +207,7 @@ Partial Class Form2
         '
         Me.Button_Delete.Location = New System.Drawing.Point(356, 189)
         Me.Button_Delete.Name = "Button_Delete"
-        Me.Button_Delete.Size = New System.Drawing.Size(100, 30)
+        Me.Button_Delete.Size = New System.Drawing.Size(100, 33)
         Me.Button_Delete.TabIndex = 8
         Me.Button_Delete.Text = "削除"
         Me.Button_Delete.UseVisualStyleBackColor = True

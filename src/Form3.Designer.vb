@@ -48,16 +48,16 @@ Partial Class Form3
         '
         Me.ComboBox_Doing.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox_Doing.Items.AddRange(New Object() {"コピー", "移動", "mp4にエンコード (HandBrakeCLI)"})
-        Me.ComboBox_Doing.Location = New System.Drawing.Point(150, 12)
+        Me.ComboBox_Doing.Location = New System.Drawing.Point(175, 12)
         Me.ComboBox_Doing.Name = "ComboBox_Doing"
-        Me.ComboBox_Doing.Size = New System.Drawing.Size(260, 25)
+        Me.ComboBox_Doing.Size = New System.Drawing.Size(235, 25)
         Me.ComboBox_Doing.TabIndex = 1
         '
         'Button_Video
         '
-        Me.Button_Video.Location = New System.Drawing.Point(416, 9)
+        Me.Button_Video.Location = New System.Drawing.Point(416, 8)
         Me.Button_Video.Name = "Button_Video"
-        Me.Button_Video.Size = New System.Drawing.Size(150, 31)
+        Me.Button_Video.Size = New System.Drawing.Size(150, 33)
         Me.Button_Video.TabIndex = 2
         Me.Button_Video.Text = "エンコードの設定"
         Me.Button_Video.UseVisualStyleBackColor = True
@@ -74,9 +74,9 @@ Partial Class Form3
         '
         Me.ComboBox_confirm.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox_confirm.Items.AddRange(New Object() {"確認する", "上書きする", "スキップする", "キャンセルする"})
-        Me.ComboBox_confirm.Location = New System.Drawing.Point(150, 47)
+        Me.ComboBox_confirm.Location = New System.Drawing.Point(175, 47)
         Me.ComboBox_confirm.Name = "ComboBox_confirm"
-        Me.ComboBox_confirm.Size = New System.Drawing.Size(260, 25)
+        Me.ComboBox_confirm.Size = New System.Drawing.Size(235, 25)
         Me.ComboBox_confirm.TabIndex = 4
         '
         'Label3
@@ -91,9 +91,9 @@ Partial Class Form3
         '
         Me.ComboBox_differential.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox_differential.Items.AddRange(New Object() {"しない", "サイズが違う時", "コピー元が大きい時", "コピー元が小さい時", "コピー元の更新日時が新しい時", "サイズと更新日時が両方違う時", "サイズか更新日時が違う時"})
-        Me.ComboBox_differential.Location = New System.Drawing.Point(150, 82)
+        Me.ComboBox_differential.Location = New System.Drawing.Point(175, 82)
         Me.ComboBox_differential.Name = "ComboBox_differential"
-        Me.ComboBox_differential.Size = New System.Drawing.Size(260, 25)
+        Me.ComboBox_differential.Size = New System.Drawing.Size(235, 25)
         Me.ComboBox_differential.TabIndex = 6
         '
         'CheckBox_FileTime1
