@@ -487,8 +487,8 @@ ErrorCatch:
     End Function
 
     ''' <summary>
-    ''' Reading uses INIFileStr, 256 lines and more as the file needs. Writing builds the separate INIFileStrEnd list,
-    ''' so Write does not change what Read returns.
+    ''' Reading uses INIFileStr, 256 lines and more as the file needs. Writing builds the separate
+    ''' INIFileStrEnd list, so Write does not change what Read returns.
     ''' </summary>
     Public Class INI
         Public Shared Sub FileLoad(ByVal Send_FullPath As String)
