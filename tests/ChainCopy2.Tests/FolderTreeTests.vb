@@ -39,7 +39,16 @@ Public Class FolderTreeTests
             Dim Tree = OpenDialog(Of ChainCopy2.Form4)(f.BoxPanel(0), "Label_SavePath_DoubleClick")
             Assert.Equal("コンピューター\マイドキュメント\" & Name & "\dest", OnUi(Function() Tree.TreeView1.SelectedNode.FullPath))
 
+            ' A name that is already on disk is refused with a message, and asked again.
+            Directory.CreateDirectory(Path.Combine(Home, Name, "dest", "taken"))
             Raise(Tree.Button3, "PerformClick", True)
+            AnswerInputBox("サブフォルダ名の入力", "taken")
+            Dim Message As Form = Nothing
+            WaitFor(Function()
+                        Message = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.Text = "フォルダの重複")
+                        Return Message IsNot Nothing
+                    End Function, "the message")
+            OnUi(Sub() Message.Controls.OfType(Of Button)().First().PerformClick())
             AnswerInputBox("サブフォルダ名の入力", "new1")
             WaitFor(Function() OnUi(Function() Tree.TreeView1.SelectedNode.Text) = "new1", "the new subfolder")
             Assert.Equal({"new1", "サブフォルダ名の変更"}, OnUi(Function() {Tree.TreeView1.SelectedNode.Text, Tree.Button3.Text}))
