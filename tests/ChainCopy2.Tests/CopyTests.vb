@@ -74,4 +74,40 @@ Public Class CopyTests
         Assert.Equal("!  4", OnUi(Function() f.BoxPanel(0).Label_ErrSort.Text))
         Quit()
     End Sub
+
+    <Fact>
+    Public Sub DifferentialModesCopyOnlyWhatTheirRuleSays()
+        Dim Src As String = NewDir()
+        Dim Dests() As String = {NewDir(), NewDir(), NewDir()}
+        Dim Old As New Date(2015, 3, 4, 5, 6, 7), Later As New Date(2020, 1, 1)
+        ' Each pair: the source file and the one already at the destination.
+        Dim Pair = Sub(Dest As String, Name As String, SrcSize As Integer, SrcTime As Date, DestSize As Integer, DestTime As Date)
+                       MakeFile(Path.Combine(Src, Name), SrcSize)
+                       File.SetLastWriteTime(Path.Combine(Src, Name), SrcTime)
+                       File.WriteAllBytes(Path.Combine(Dest, Name), New Byte(DestSize - 1) {})
+                       File.SetLastWriteTime(Path.Combine(Dest, Name), DestTime)
+                   End Sub
+        Pair(Dests(0), "larger", 200, Old, 100, Old)
+        Pair(Dests(0), "smaller", 100, Old, 200, Old)
+        Pair(Dests(1), "newer", 100, Later, 100, Old)
+        Pair(Dests(1), "older", 100, Old, 100, Later)
+        Pair(Dests(2), "same", 100, Old, 100, Old)
+        Pair(Dests(2), "otherTime", 100, Later, 100, Old)
+        ' Mode 2 copies a larger source, 4 a later one, 6 one whose size or time differs.
+        Dim f = Start({"BOX_NUMBER_X=3", "BOX_NUMBER_Y=1",
+                       "[00]SAVEPATH=" & Dests(0), "[00]DIFFERENTIAL=2", "[00]CONFIRM=1",
+                       "[01]SAVEPATH=" & Dests(1), "[01]DIFFERENTIAL=4", "[01]CONFIRM=1",
+                       "[02]SAVEPATH=" & Dests(2), "[02]DIFFERENTIAL=6", "[02]CONFIRM=1"})
+        DropFiles(f.BoxPanel(0), Path.Combine(Src, "larger"), Path.Combine(Src, "smaller"))
+        DropFiles(f.BoxPanel(1), Path.Combine(Src, "newer"), Path.Combine(Src, "older"))
+        DropFiles(f.BoxPanel(2), Path.Combine(Src, "same"), Path.Combine(Src, "otherTime"))
+        RunQueue(f.BoxPanel(0))
+        WaitFor(Function() OnUi(Function() f.BoxPanel.All(Function(b) b.ListView1.Items.Count = 0)), "all three queues")
+
+        Dim Copied = Function(Dest As String, Name As String) File.ReadAllBytes(Path.Combine(Dest, Name)).Any(Function(b) b <> 0)
+        Assert.Equal({True, False, True, False, False, True},
+                     {Copied(Dests(0), "larger"), Copied(Dests(0), "smaller"), Copied(Dests(1), "newer"),
+                      Copied(Dests(1), "older"), Copied(Dests(2), "same"), Copied(Dests(2), "otherTime")})
+        Quit()
+    End Sub
 End Class

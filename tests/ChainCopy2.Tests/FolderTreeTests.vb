@@ -86,8 +86,9 @@ Public Class FolderTreeTests
 
     <Fact>
     Public Sub FolderDroppedOnTheLabelBecomesTheDestination()
-        Dim Folder As String = NewDir()
-        Dim f = Start(OneBox(NewDir()))
+        Dim Folder As String = NewDir(), Saved As String = NewDir()
+        Dim f = Start(OneBox(Saved))
+        WaitFor(Function() OnUi(Function() CStr(f.BoxPanel(0).Label_SavePath.Tag)) = Saved, "the saved destination")
         Dim e As New DragEventArgs(New DataObject(DataFormats.FileDrop, {Folder}), 0, 0, 0, DragDropEffects.All, DragDropEffects.All)
         OnUi(Sub() GetType(ChainCopy2.UserControl1).GetMethod("Label_SavePath_DragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.BoxPanel(0), New Object() {Nothing, e}))
         Assert.Equal({Folder, Path.GetFileName(Folder)}, OnUi(Function() {CStr(f.BoxPanel(0).Label_SavePath.Tag), f.BoxPanel(0).Label_SavePath.Text}))
