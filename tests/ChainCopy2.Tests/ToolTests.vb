@@ -30,7 +30,7 @@ Public Class ToolTests
     End Sub
 
     <Fact>
-    Public Sub EncodeBoxMakesAnMp4WithTheForm6CommandShowingItsProgress()
+    Public Sub EncodeBoxMakesAnMp4WithTheCommandForm6BuildsShowingItsProgress()
         Dim Src As String = NewDir(), Dest As String = NewDir()
         ' A 2.4-second YUV4MPEG2 clip of noise, 320 x 240 at 25 frames a second.
         Dim Rnd As New Random(5)
@@ -48,18 +48,15 @@ Public Class ToolTests
         Dim Box = f.BoxPanel(0)
 
         Dim Settings = OpenDialog(Of ChainCopy2.Form3)(Box.Button1, "PerformClick")
+        ' Form6 opens in its settings mode and builds the command, -4 included, from its fields.
         Dim Encode = OpenDialog(Of ChainCopy2.Form6)(Settings.Button_Video, "PerformClick")
-        OnUi(Sub()
-                 Encode.Video_RadioButton2.Checked = True
-                 Encode.Video_TextBox3.Text = "-i <LOADPATH> -o <SAVEPATH> -e x264 -q 30 --encoder-preset=veryslow"
-                 Encode.Button1.PerformClick()
-             End Sub)
+        OnUi(Sub() Encode.Button1.PerformClick())
         WaitFor(Function() Encode.IsDisposed, "Form6 to close")
         OnUi(Sub()
                  Settings.ComboBox_Doing.SelectedIndex = 2
                  Settings.Button1.PerformClick()
              End Sub)
-        Assert.Equal("-i <LOADPATH> -o <SAVEPATH> -e x264 -q 30 --encoder-preset=veryslow", OnUi(Function() Box.BoxSetting_Video_CommandText))
+        Assert.Contains(" -f mp4 -4 ", OnUi(Function() Box.BoxSetting_Video_CommandText))
 
         DropFiles(Box, Path.Combine(Src, "clip.y4m"))
         OnUi(Sub() f.CheckBox1.Checked = True)
@@ -77,6 +74,7 @@ Public Class ToolTests
         Scan.RedirectStandardError = True
         Dim Report As String = Process.Start(Scan).StandardError.ReadToEnd()
         Assert.Contains("+ duration: 00:00:02", Report)
+        Assert.Contains("+ size: 320x240", Report)
         Quit()
     End Sub
 
