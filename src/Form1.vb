@@ -768,6 +768,9 @@ Public Class Form1
 
         '中断されたファイル以外を変更
         If Send_Skip = 0 Then
+            ' A fresh start forgets the overwrite answer given for the rest of an earlier run.
+            GetForm5Check = -1
+            GetCopyThreadRefresh_Dialog_Check = -1
             For y = 0 To BoxPanel.Length - 1
                 For x = 0 To BoxPanel(y).ListView1.Items.Count - 1
                     If BoxPanel(y).ListView1.Items(x).Text <> "" Then
@@ -826,7 +829,7 @@ Public Class Form1
                             ' These fields hand the settings to the new thread. Only one copy
                             ' thread runs at a time: CheckBox1 starts one only when
                             ' BackgroundThred_Copy is Nothing, and each end report starts the
-                            ' next.
+                            ' next when none runs.
                             BackgroundThred_ListViewItem = BoxPanel(y).ListView1.Items(x)
 
                             ' 256,000 bytes per chunk. Verify, pause and throttling all work per
@@ -1145,8 +1148,8 @@ Public Class Form1
 
                 ' GetCopyThreadRefresh_Dialog_Check takes GetForm5Check after each dialog call.
                 ' Once it holds anything other than -1, that value is used for every later file
-                ' without looking at the destination or asking again. It goes back to -1 when the
-                ' queue finishes, or when a break arrives while stopped.
+                ' without looking at the destination or asking again. It goes back to -1 at a
+                ' fresh start, when the queue finishes, or when a break arrives while stopped.
                 If GetCopyThreadRefresh_Dialog_Check = -1 Then
                     OKcheckVerify = -1
                     If ifDir = 0 Then
@@ -1752,14 +1755,24 @@ Exit6Next:
                         End If
                         System.IO.File.SetAttributes(CreateFolderSave(x), LoadFileAttributes)
 
-                        '(M) if 移動
-                        If Doing = 1 Then
-                            Module1.FileStream.KillFile(CreateFolderGet(x))
-                        End If
-
                     End If
 
                 Next
+
+                '(M) if 移動
+                If Doing = 1 Then
+                    ' The source folders the move emptied go, longest path first, so each one
+                    ' before its parent. A folder that still holds a file (skipped, or up to
+                    ' date) stays.
+                    For Each x In Enumerable.Range(0, CreateFolderGet.Length).OrderByDescending(Function(i) CreateFolderGet(i).Length)
+                        If System.IO.Directory.Exists(CreateFolderSave(x)) Then
+                            Try
+                                System.IO.Directory.Delete(CreateFolderGet(x))
+                            Catch ex As Exception
+                            End Try
+                        End If
+                    Next
+                End If
 
             End If
 
@@ -2087,8 +2100,9 @@ Exit6Next:
                 ' canceled ends the chain here and keeps the totals. Otherwise the chain goes on
                 ' while any panel with a save path still has an item whose text is set and does
                 ' not start with "△". A break while stopped resets the totals instead of
-                ' continuing.
-                If Send_Str <> "canceled" Then
+                ' continuing. A break whose clearing has already started the next item through
+                ' the start button leaves that one copy thread alone.
+                If Send_Str <> "canceled" AndAlso BackgroundThred_Copy Is Nothing Then
 
                     Retu = 0
                     For i = 0 To BoxPanel.Length - 1

@@ -30,17 +30,26 @@ Public Class CopyTests
     End Sub
 
     <Fact>
-    Public Sub MoveBoxRemovesTheSources()
+    Public Sub MoveBoxRemovesTheSourcesAndKeepsAFolderWithASkippedFile()
         Dim Src As String = NewDir(), Dest As String = NewDir()
         Dim A = MakeFile(Path.Combine(Src, "a.bin"), 300000)
         MakeFile(Path.Combine(Src, "dir", "b.bin"), 10)
-        Dim f = Start(OneBox(Dest, "DOING=1"))
-        DropFiles(f.BoxPanel(0), Path.Combine(Src, "a.bin"), Path.Combine(Src, "dir"))
+        MakeFile(Path.Combine(Src, "dir", "deep", "er", "c.bin"), 10)
+        MakeFile(Path.Combine(Src, "part", "moved", "d.bin"), 10)
+        MakeFile(Path.Combine(Src, "part", "held", "e.bin"), 10)
+        MakeFile(Path.Combine(Dest, "part", "held", "e.bin"), 5)
+        ' CONFIRM=2 skips a file that is already at the destination.
+        Dim f = Start(OneBox(Dest, "DOING=1", "CONFIRM=2"))
+        DropFiles(f.BoxPanel(0), Path.Combine(Src, "a.bin"), Path.Combine(Src, "dir"), Path.Combine(Src, "part"))
         RunQueue(f.BoxPanel(0))
         Assert.Equal(A, File.ReadAllBytes(Path.Combine(Dest, "a.bin")))
         Assert.True(File.Exists(Path.Combine(Dest, "dir", "b.bin")))
+        Assert.True(File.Exists(Path.Combine(Dest, "dir", "deep", "er", "c.bin")))
         Assert.False(File.Exists(Path.Combine(Src, "a.bin")))
-        Assert.False(File.Exists(Path.Combine(Src, "dir", "b.bin")))
+        Assert.False(Directory.Exists(Path.Combine(Src, "dir")))
+        Assert.Equal({Path.Combine(Src, "part", "held", "e.bin")}, Directory.GetFileSystemEntries(Path.Combine(Src, "part"), "*", SearchOption.AllDirectories).Where(Function(p) File.Exists(p)))
+        Assert.False(Directory.Exists(Path.Combine(Src, "part", "moved")))
+        Assert.Equal(5, New FileInfo(Path.Combine(Dest, "part", "held", "e.bin")).Length)
         Quit()
     End Sub
 

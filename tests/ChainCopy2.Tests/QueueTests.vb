@@ -40,36 +40,48 @@ Public Class QueueTests
     End Sub
 
     <Fact>
-    Public Sub Form5AnswerForTheRestOfTheRunIsNotAskedAgain()
-        Dim Src As String = NewDir(), Dest As String = NewDir()
+    Public Sub Form5AnswerForTheRestOfTheRunIsNotAskedAgainNorKeptForTheNextRun()
+        Dim Src As String = NewDir(), Dest As String = NewDir(), SkipDest As String = NewDir()
         For Each Name As String In {"a.bin", "b.bin", "c.bin"}
             MakeFile(Path.Combine(Src, Name), 500)
             File.WriteAllText(Path.Combine(Dest, Name), "old")
+            File.WriteAllText(Path.Combine(SkipDest, Name), "old")
         Next
-        Dim f = Start(OneBox(Dest))
+        Dim f = Start({"BOX_NUMBER_X=2", "BOX_NUMBER_Y=1", "[00]SAVEPATH=" & Dest, "[01]SAVEPATH=" & SkipDest, "[01]CONFIRM=2"})
         DropFiles(f.BoxPanel(0), Directory.GetFiles(Src))
         OnUi(Sub() f.CheckBox1.Checked = True)
-        Answer(Of ChainCopy2.Form5)(Function(q) q.Button2, True)
-        WaitFor(Function() Texts(f.BoxPanel(0)).SequenceEqual({"△スキップ", "△スキップ", "△スキップ"}), "all three skipped")
-        Assert.Equal("old", File.ReadAllText(Path.Combine(Dest, "c.bin")))
+        Answer(Of ChainCopy2.Form5)(Function(q) q.Button1, True)
+        WaitFor(Function() OnUi(Function() f.BoxPanel(0).ListView1.Items.Count = 0 AndAlso f.BackgroundThred_Copy Is Nothing), "all three overwritten")
+        Assert.Equal(File.ReadAllBytes(Path.Combine(Src, "c.bin")), File.ReadAllBytes(Path.Combine(Dest, "c.bin")))
+
+        ' The next run, on a box that always skips, gets its own answer.
+        DropFiles(f.BoxPanel(1), Path.Combine(Src, "a.bin"), Path.Combine(Src, "b.bin"))
+        WaitFor(Function() Texts(f.BoxPanel(1)).SequenceEqual({"△スキップ", "△スキップ"}), "both skipped")
+        Assert.Equal("old", File.ReadAllText(Path.Combine(SkipDest, "a.bin")))
+        Assert.Equal("old", File.ReadAllText(Path.Combine(SkipDest, "b.bin")))
         Quit()
     End Sub
 
     <Fact>
-    Public Sub ClearRemovesAWaitingItemAndForm8AbortsTheRunningOne()
+    Public Sub ClearRemovesAWaitingItemAndForm8AbortsTheRunningOneAndTheRunGoesOnOnce()
         Dim Src As String = NewDir(), Dest As String = NewDir()
         MakeFile(Path.Combine(Src, "1big.bin"), 3000000)
-        MakeFile(Path.Combine(Src, "2big.bin"), 3000000)
+        MakeFile(Path.Combine(Src, "2big.bin"), 30000000)
         MakeFile(Path.Combine(Src, "3wait.bin"), 10)
+        Dim Rest() As String = {"4.bin", "5.bin", "6.bin"}
+        For Each Name As String In Rest
+            MakeFile(Path.Combine(Src, Name), 300000, Name.Length + Asc(Name))
+        Next
         Dim f = Start(OneBox(Dest))
         Dim Box = f.BoxPanel(0)
-        DropFiles(Box, Directory.GetFiles(Src))
+        DropFiles(Box, Directory.GetFiles(Src).OrderBy(Function(p) p).ToArray())
         OnUi(Sub() Box.ListView1.Items(2).Selected = True)
         Raise(Box, "ToolStripMenuItem_clear_Click")
-        Assert.Equal({"□待機中", "□待機中"}, Texts(Box))
+        Assert.Equal({"□待機中", "□待機中", "□待機中", "□待機中", "□待機中"}, Texts(Box))
 
-        ' Started and stopped at once, the copy waits after its first chunk; Form8's first button
-        ' aborts it and deletes the partial target, the second keeps it.
+        ' Started and stopped at once, the copy waits after its first chunk. Form8's first button
+        ' aborts it and deletes the partial target; the second keeps it, here with the start button
+        ' on again, so the rest of the queue goes on.
         For Each Target As String In {"1big.bin", "2big.bin"}
             OnUi(Sub()
                      f.CheckBox1.Checked = True
@@ -78,12 +90,26 @@ Public Class QueueTests
             WaitFor(Function() File.Exists(Path.Combine(Dest, Target)), "the first chunk")
             OnUi(Sub() Box.ListView1.Items(0).Selected = True)
             Raise(Box, "ToolStripMenuItem_clear_Click", True)
-            Answer(Of ChainCopy2.Form8)(Function(d) If(Target = "1big.bin", d.Button1, d.Button2))
-            WaitFor(Function() OnUi(Function() f.BackgroundThred_Copy Is Nothing AndAlso Not f.CheckBox1.Checked), "the abort")
+            Dim Abort = WaitForForm(Of ChainCopy2.Form8)()
+            OnUi(Sub()
+                     f.CheckBox1.Checked = (Target = "2big.bin")
+                     If Target = "1big.bin" Then Abort.Button1.PerformClick() Else Abort.Button2.PerformClick()
+                 End Sub)
+            Dim Aborts As Integer = If(Target = "1big.bin", 1, 2)
+            WaitFor(Function() OnUi(Function() Box.BoxSetting_ErrHistory.Length) >= 5 * Aborts, "the abort in the history")
         Next
-        Assert.Empty(Texts(Box))
-        Assert.Equal({Path.Combine(Dest, "2big.bin")}, Directory.GetFiles(Dest))
-        Assert.Equal({"中断", "中断"}, HistoryRows(Box).Select(Function(r) r(0)))
+        Dim Asked As Boolean
+        WaitFor(Function()
+                    Asked = Asked OrElse Application.OpenForms.OfType(Of ChainCopy2.Form5)().Any()
+                    Return Asked OrElse OnUi(Function() Box.ListView1.Items.Count = 0 AndAlso f.BackgroundThred_Copy Is Nothing)
+                End Function, "the rest of the queue")
+        Assert.False(Asked, "an overwrite question")
+        Assert.False(File.Exists(Path.Combine(Dest, "1big.bin")))
+        Assert.True(File.Exists(Path.Combine(Dest, "2big.bin")))
+        For Each Name As String In Rest
+            Assert.Equal(File.ReadAllBytes(Path.Combine(Src, Name)), File.ReadAllBytes(Path.Combine(Dest, Name)))
+        Next
+        Assert.Equal({"成功", "成功", "成功", "中断", "中断"}, HistoryRows(Box).Select(Function(r) r(0)))
         Quit()
     End Sub
 End Class
