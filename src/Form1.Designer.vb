@@ -299,6 +299,7 @@ Partial Class Form1
         '
         'StatusStrip2
         '
+        Me.StatusStrip2.AutoSize = False
         Me.StatusStrip2.Location = New System.Drawing.Point(0, 599)
         Me.StatusStrip2.Name = "StatusStrip2"
         Me.StatusStrip2.Padding = New System.Windows.Forms.Padding(2, 0, 21, 0)

@@ -494,8 +494,10 @@ Public Class Form1
                     WaitStartTime = CInt(Str) * 1000
                 End If
 
-                ' Ticks every 200 ms, measured against GetTickCount taken here.
+                ' Ticks every 200 ms, measured against GetTickCount taken here. A new answer
+                ' replaces a countdown that is still running.
                 TempStartTime = GetTickCount
+                If StartTimer IsNot Nothing Then StartTimer.Dispose()
                 StartTimer = New System.Windows.Forms.Timer
                 AddHandler StartTimer.Tick, AddressOf StartTimer_Tick
                 StartTimer.Interval = 200

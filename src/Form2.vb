@@ -30,7 +30,17 @@ Public Class Form2
 
     Private Sub Button_Add_Click(sender As Object, e As EventArgs) Handles Button_Add.Click
         Dim Argument As String = TextBox1.Text
+        Dim Seconds As Integer
 
+        ' Only what EndCommandThred can run is added: an interval of whole seconds that fit its
+        ' milliseconds, and a sound file that exists.
+        If ComboBox_Kind.Text = "インターバル" AndAlso (Not Integer.TryParse(Argument, Seconds) OrElse Seconds < 0 OrElse Seconds > Integer.MaxValue \ 1000) Then
+            MsgBox("インターバルは秒数 (整数) で入力してください。", MsgBoxStyle.Exclamation, "追加できません")
+            Exit Sub
+        ElseIf ComboBox_Kind.Text = "音を鳴らす" AndAlso Not IO.File.Exists(Argument) Then
+            MsgBox("音のファイルが見つかりません。", MsgBoxStyle.Exclamation, "追加できません")
+            Exit Sub
+        End If
         If ComboBox_Kind.Text = "コマンドラインの実行" Then
             Argument = TextBox1.Text & "|-|" & TextBox2.Text & "|-|" & ComboBox_Bit.Text
         End If

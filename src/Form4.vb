@@ -485,11 +485,13 @@ Public Class Form4
                 TreeView1.SelectedNode = TreeView1.Nodes.Item(0)
                 TreeView1_NodeMouseClick(Nothing, Nothing)
 
-                If LCase(TempTreeNodePath) = LCase(Path_Desktop) OrElse TempTreeNodePath Like Path_Desktop & "\*" Then
+                If LCase(TempTreeNodePath) = LCase(Path_Desktop) OrElse TempTreeNodePath Like Path_Desktop & "[\/]*" Then
                     TempTreeNodePath = Replace(TempTreeNodePath, Path_Desktop, "デスクトップ")
-                ElseIf LCase(TempTreeNodePath) = LCase(Path_MyDocuments) OrElse TempTreeNodePath Like Path_MyDocuments & "\*" Then
+                ElseIf LCase(TempTreeNodePath) = LCase(Path_MyDocuments) OrElse TempTreeNodePath Like Path_MyDocuments & "[\/]*" Then
                     TempTreeNodePath = Replace(TempTreeNodePath, Path_MyDocuments, "マイドキュメント")
                 End If
+                ' A folder saved as the system lists it may use "/", which is split like "\".
+                TempTreeNodePath = Replace(TempTreeNodePath, "/", "\")
 
                 If InStr(TempTreeNodePath, "\") = 0 Then
                     TempTreeNodeName = TempTreeNodePath

@@ -125,6 +125,16 @@ Public Module App
         Return WaitForForm(Of T)()
     End Function
 
+    ''' <summary>Waits for the message box with the given title and closes it with its button.</summary>
+    Public Sub CloseMessage(ByVal Title As String)
+        Dim Message As Form = Nothing
+        WaitFor(Function()
+                    Message = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.Text = Title)
+                    Return Message IsNot Nothing
+                End Function, Title)
+        OnUi(Sub() Message.Controls.OfType(Of Button)().First().PerformClick())
+    End Sub
+
     ''' <summary>Answers the InputBox with the given title.</summary>
     Public Sub AnswerInputBox(ByVal Title As String, ByVal Text As String)
         Dim Box As Form = Nothing

@@ -29,26 +29,32 @@ Public Class FolderTreeTests
     End Sub
 
     <Fact>
-    Public Sub TreeOpensOnTheDestinationAndOkSetsAPendingSubfolderMadeRenamedAndDeletedThere()
-        ' A destination as Windows writes it, under the documents folder.
+    Public Sub OkOnAFolderSavesItTheTreeOpensThereAndOkSetsAPendingSubfolderMadeRenamedAndDeletedThere()
         Dim Home As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
         Dim Name As String = "cc2tree" & Guid.NewGuid().ToString("N").Substring(0, 6)
         Directory.CreateDirectory(Path.Combine(Home, Name, "dest"))
         Try
-            Dim f = Start(OneBox(Home & "\" & Name & "\dest"))
+            Dim f = Start({"BOX_NUMBER_X=1", "BOX_NUMBER_Y=1"})
             Dim Tree = OpenDialog(Of ChainCopy2.Form4)(f.BoxPanel(0), "Label_SavePath_DoubleClick")
+            Dim Node As TreeNode = OnUi(Function() Tree.TreeView1.Nodes(0))
+            ClickNode(Tree, Node)
+            For Each Text As String In {"マイドキュメント", Name, "dest"}
+                Node = OnUi(Function() Node.Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = Text))
+                ClickNode(Tree, Node)
+            Next
+            OnUi(Sub() Tree.Button1.PerformClick())
+            WaitFor(Function() Tree.IsDisposed, "Form4 to close")
+            Assert.Equal({Path.Combine(Home, Name, "dest"), "dest"}, OnUi(Function() {CStr(f.BoxPanel(0).Label_SavePath.Tag), f.BoxPanel(0).Label_SavePath.Text}))
+
+            ' Opened again, the tree shows the folder it saved.
+            Tree = OpenDialog(Of ChainCopy2.Form4)(f.BoxPanel(0), "Label_SavePath_DoubleClick")
             Assert.Equal("コンピューター\マイドキュメント\" & Name & "\dest", OnUi(Function() Tree.TreeView1.SelectedNode.FullPath))
 
             ' A name that is already on disk is refused with a message, and asked again.
             Directory.CreateDirectory(Path.Combine(Home, Name, "dest", "taken"))
             Raise(Tree.Button3, "PerformClick", True)
             AnswerInputBox("サブフォルダ名の入力", "taken")
-            Dim Message As Form = Nothing
-            WaitFor(Function()
-                        Message = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.Text = "フォルダの重複")
-                        Return Message IsNot Nothing
-                    End Function, "the message")
-            OnUi(Sub() Message.Controls.OfType(Of Button)().First().PerformClick())
+            CloseMessage("フォルダの重複")
             AnswerInputBox("サブフォルダ名の入力", "new1")
             WaitFor(Function() OnUi(Function() Tree.TreeView1.SelectedNode.Text) = "new1", "the new subfolder")
             Assert.Equal({"new1", "サブフォルダ名の変更"}, OnUi(Function() {Tree.TreeView1.SelectedNode.Text, Tree.Button3.Text}))
@@ -66,18 +72,7 @@ Public Class FolderTreeTests
             WaitFor(Function() OnUi(Function() Tree.TreeView1.SelectedNode.Text) = "keep", "the second subfolder")
             OnUi(Sub() Tree.Button1.PerformClick())
             WaitFor(Function() Tree.IsDisposed, "Form4 to close")
-            Assert.EndsWith(Name & "/dest\keep", OnUi(Function() CStr(f.BoxPanel(0).Label_SavePath.Tag)))
-
-            ' OK on a folder that exists.
-            Tree = OpenDialog(Of ChainCopy2.Form4)(f.BoxPanel(0), "Label_SavePath_DoubleClick")
-            Dim Node As TreeNode = OnUi(Function() Tree.TreeView1.Nodes(0))
-            For Each Text As String In {"マイドキュメント", Name, "dest"}
-                Node = OnUi(Function() Node.Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = Text))
-                ClickNode(Tree, Node)
-            Next
-            OnUi(Sub() Tree.Button1.PerformClick())
-            WaitFor(Function() Tree.IsDisposed, "Form4 to close")
-            Assert.Equal({Path.Combine(Home, Name, "dest"), "dest"}, OnUi(Function() {CStr(f.BoxPanel(0).Label_SavePath.Tag), f.BoxPanel(0).Label_SavePath.Text}))
+            Assert.Equal(Path.Combine(Home, Name, "dest") & "\keep", OnUi(Function() CStr(f.BoxPanel(0).Label_SavePath.Tag)))
             Quit()
         Finally
             Directory.Delete(Path.Combine(Home, Name), True)

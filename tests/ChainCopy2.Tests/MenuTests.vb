@@ -1,7 +1,7 @@
 ''' <summary>Jobs 16, 17 and 18: the timer, the system menu and the border.</summary>
 Public Class MenuTests
     <Fact>
-    Public Sub TimerStartsTheQueueAfterTheWaitAndTextThatIsNoTimeKeepsTheEarlierWait()
+    Public Sub TimerStartsTheQueueAfterTheWaitTextThatIsNoTimeKeepsTheEarlierWaitAndANewAnswerReplacesIt()
         Dim Src As String = NewDir(), Dest As String = NewDir()
         Dim f = Start(OneBox(Dest))
         For Each Answer As String In {"2s", "soon"}
@@ -15,6 +15,19 @@ Public Class MenuTests
             WaitFor(Function() OnUi(Function() f.BackgroundThred_Copy Is Nothing), "the queue to end")
             OnUi(Sub() f.CheckBox1.Checked = False)
         Next
+
+        ' Asked again during a countdown, the new wait replaces it and the queue starts once.
+        MakeFile(Path.Combine(Src, "again"), 10)
+        DropFiles(f.BoxPanel(0), Path.Combine(Src, "again"))
+        For Each Answer As String In {"5s", "2s"}
+            Raise(f.ToolStripMenuItem_Timer, "PerformClick", True)
+            AnswerInputBox("時間設定", Answer)
+        Next
+        Dim Again As Date = Date.Now
+        WaitFor(Function() File.Exists(Path.Combine(Dest, "again")), "the second timed start")
+        Assert.InRange((Date.Now - Again).TotalSeconds, 1.7, 4.5)
+        Threading.Thread.Sleep(5000)
+        Assert.Equal(3, HistoryRows(f.BoxPanel(0)).Length)
         Quit()
     End Sub
 

@@ -1,7 +1,7 @@
 ''' <summary>Job 14: program settings in Form2.</summary>
 Public Class SettingsTests
     <Fact>
-    Public Sub Form2OkRebuildsTheGridKeepingQueuesAndSetsFastCopyOpacityAndEndCommands()
+    Public Sub Form2OkRebuildsTheGridKeepingQueuesAndSetsFastCopyOpacityAndEndCommandsItCanRun()
         Dim Src As String = NewDir()
         MakeFile(Path.Combine(Src, "a.bin"), 10)
         Dim f = Start({"BOX_NUMBER_X=1", "BOX_NUMBER_Y=3", "[00]SAVEPATH=" & NewDir()})
@@ -21,6 +21,13 @@ Public Class SettingsTests
                  Settings.ComboBox_Kind.SelectedIndex = 5
                  Settings.TextBox1.Text = "5"
                  Settings.Button_Add.PerformClick()
+                 Settings.TextBox1.Text = "abc"
+             End Sub)
+        ' An interval that is no whole number of seconds is refused with a message.
+        Raise(Settings.Button_Add, "PerformClick", True)
+        CloseMessage("追加できません")
+        OnUi(Sub()
+                 Assert.Equal(2, Settings.ListView1.Items.Count)
                  Settings.ListView1.Items(1).Checked = False
                  Settings.Button1.PerformClick()
              End Sub)
