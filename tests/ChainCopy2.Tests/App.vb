@@ -88,6 +88,11 @@ Public Module App
     ''' <summary>Turns the start button on and waits until the box's queue is empty.</summary>
     Public Sub RunQueue(ByVal Box As ChainCopy2.UserControl1)
         OnUi(Sub() Main.CheckBox1.Checked = True)
+        WaitForQueue(Box)
+    End Sub
+
+    ''' <summary>Waits until the box's queue is empty and no copy runs.</summary>
+    Public Sub WaitForQueue(ByVal Box As ChainCopy2.UserControl1)
         WaitFor(Function() OnUi(Function() Box.ListView1.Items.Count = 0 AndAlso Main.BackgroundThred_Copy Is Nothing), "the queue to end")
     End Sub
 

@@ -47,7 +47,7 @@ Public Class CopyTests
         Assert.True(File.Exists(Path.Combine(Dest, "dir", "deep", "er", "c.bin")))
         Assert.False(File.Exists(Path.Combine(Src, "a.bin")))
         Assert.False(Directory.Exists(Path.Combine(Src, "dir")))
-        Assert.Equal({Path.Combine(Src, "part", "held", "e.bin")}, Directory.GetFileSystemEntries(Path.Combine(Src, "part"), "*", SearchOption.AllDirectories).Where(Function(p) File.Exists(p)))
+        Assert.Equal({Path.Combine(Src, "part", "held", "e.bin")}, Directory.GetFiles(Path.Combine(Src, "part"), "*", SearchOption.AllDirectories))
         Assert.False(Directory.Exists(Path.Combine(Src, "part", "moved")))
         Assert.Equal(5, New FileInfo(Path.Combine(Dest, "part", "held", "e.bin")).Length)
         Quit()

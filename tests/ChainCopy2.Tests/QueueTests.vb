@@ -51,7 +51,7 @@ Public Class QueueTests
         DropFiles(f.BoxPanel(0), Directory.GetFiles(Src))
         OnUi(Sub() f.CheckBox1.Checked = True)
         Answer(Of ChainCopy2.Form5)(Function(q) q.Button1, True)
-        WaitFor(Function() OnUi(Function() f.BoxPanel(0).ListView1.Items.Count = 0 AndAlso f.BackgroundThred_Copy Is Nothing), "all three overwritten")
+        WaitForQueue(f.BoxPanel(0))
         Assert.Equal(File.ReadAllBytes(Path.Combine(Src, "c.bin")), File.ReadAllBytes(Path.Combine(Dest, "c.bin")))
 
         ' The next run, on a box that always skips, gets its own answer.
