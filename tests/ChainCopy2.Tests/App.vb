@@ -151,5 +151,6 @@ Public Module App
                  Box.Controls.OfType(Of TextBox)().Single().Text = Text
                  Box.AcceptButton.PerformClick()
              End Sub)
+        WaitFor(Function() OnUi(Function() Not Box.Visible), Title & " to close")
     End Sub
 End Module
