@@ -1969,8 +1969,6 @@ Exit6Next:
         Dim i As Integer
         Dim i2 As Integer
         Dim ItemSize As Long
-        Dim zTotalBytes As Long
-        Dim zRemainBytes As Long
         Dim Retu As Integer
 
         Try
@@ -2079,23 +2077,7 @@ Exit6Next:
                     StatusStrip1_Paint(Nothing, Nothing)
                 End If
 
-                Try
-                    DiskSpaceEx(CStr(BoxPanel(Send_BoxIndex).Label_SavePath.Tag), zRemainBytes, zTotalBytes)
-
-                    If zTotalBytes > 0 Then
-                        ' GaugeSize is the free fraction. Example: 400,000,000,000 free of
-                        ' 1,000,000,000,000 gives 0.4 and "600,000MB / 1,000,000MB", where MB is
-                        ' 1,000,000 bytes. Any failure hides the gauge with -1.
-                        BoxPanel(Send_BoxIndex).GaugeSize = zRemainBytes / zTotalBytes
-                        BoxPanel(Send_BoxIndex).Label_DriveSize.Text = Format((zTotalBytes - zRemainBytes) \ 1000000, "0,0") & "MB / " & Format(zTotalBytes \ 1000000, "0,0") & "MB"
-                    Else
-                        BoxPanel(Send_BoxIndex).GaugeSize = -1
-                        BoxPanel(Send_BoxIndex).Label_DriveSize.Text = Nothing
-                    End If
-                Catch ex As Exception
-                    BoxPanel(Send_BoxIndex).GaugeSize = -1
-                    BoxPanel(Send_BoxIndex).Label_DriveSize.Text = Nothing
-                End Try
+                DriveGaugeChange(Send_BoxIndex)
 
                 Me.Refresh()
 

@@ -31,9 +31,6 @@ Module Module3
     ''' when Send_LabelFolder is 1, else the given text), its icon and the drive gauge.
     ''' </summary>
     Public Sub SavePathChange(ByVal Send_BoxIndex As Integer, ByVal Send_LabelFolder As Integer, ByVal Send_LabelText As String, ByVal Send_SavePath As String)
-        Dim zTotalBytes As Long
-        Dim zRemainBytes As Long
-
         With Form1.BoxPanel(Send_BoxIndex)
             .Label_SavePath.Tag = Send_SavePath
             If Send_LabelFolder = 1 Then
@@ -42,11 +39,26 @@ Module Module3
                 .Label_SavePath.Text = Send_LabelText
             End If
             .PictureBox_Icon.Image = GetFileIcon(Send_SavePath)
+            DriveGaugeChange(Send_BoxIndex)
+            .Panel1.Refresh()
+        End With
+    End Sub
 
-            ' The same gauge as CopyThreadEnd_Change: the free fraction of the drive.
+    ''' <summary>
+    ''' The drive gauge of a box: the free fraction of the drive that holds its destination.
+    ''' </summary>
+    Public Sub DriveGaugeChange(ByVal Send_BoxIndex As Integer)
+        Dim zTotalBytes As Long
+        Dim zRemainBytes As Long
+
+        With Form1.BoxPanel(Send_BoxIndex)
             Try
-                DiskSpaceEx(Send_SavePath, zRemainBytes, zTotalBytes)
+                DiskSpaceEx(CStr(.Label_SavePath.Tag), zRemainBytes, zTotalBytes)
+
                 If zTotalBytes > 0 Then
+                    ' GaugeSize is the free fraction. Example: 400,000,000,000 free of
+                    ' 1,000,000,000,000 gives 0.4 and "600,000MB / 1,000,000MB", where MB is
+                    ' 1,000,000 bytes. Any failure hides the gauge with -1.
                     .GaugeSize = zRemainBytes / zTotalBytes
                     .Label_DriveSize.Text = Format((zTotalBytes - zRemainBytes) \ 1000000, "0,0") & "MB / " & Format(zTotalBytes \ 1000000, "0,0") & "MB"
                 Else
@@ -57,7 +69,6 @@ Module Module3
                 .GaugeSize = -1
                 .Label_DriveSize.Text = Nothing
             End Try
-            .Panel1.Refresh()
         End With
     End Sub
 
