@@ -47,13 +47,13 @@ Public Module App
         Loop
     End Sub
 
-    ''' <summary>Waits until a window of the type is open and shown, and gives it.</summary>
-    Public Function WaitForForm(Of T As Form)() As T
+    ''' <summary>Waits until a window of the type, with the title if one is given, is shown, and gives it.</summary>
+    Public Function WaitForForm(Of T As Form)(Optional ByVal Title As String = Nothing) As T
         Dim Found As T = Nothing
         WaitFor(Function()
-                    Found = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                    Found = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso (Title Is Nothing OrElse f.Text = Title))
                     Return Found IsNot Nothing
-                End Function, GetType(T).Name)
+                End Function, If(Title, GetType(T).Name))
         Return Found
     End Function
 
@@ -111,7 +111,7 @@ Public Module App
         Raise(Box, "PictureBox_History_Click", True)
         Dim History = WaitForForm(Of ChainCopy2.Form7)()
         Dim Rows = OnUi(Function() History.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray()).ToArray())
-        OnUi(Sub() History.Close())
+        CloseWith(History, Sub() History.Close())
         Return Rows
     End Function
 
@@ -132,25 +132,25 @@ Public Module App
 
     ''' <summary>Waits for the message box with the given title and closes it with its button.</summary>
     Public Sub CloseMessage(ByVal Title As String)
-        Dim Message As Form = Nothing
-        WaitFor(Function()
-                    Message = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.Text = Title)
-                    Return Message IsNot Nothing
-                End Function, Title)
-        OnUi(Sub() Message.Controls.OfType(Of Button)().First().PerformClick())
+        Dim Message As Form = WaitForForm(Of Form)(Title)
+        CloseWith(Message, Sub() Message.Controls.OfType(Of Button)().First().PerformClick())
     End Sub
 
     ''' <summary>Answers the InputBox with the given title.</summary>
     Public Sub AnswerInputBox(ByVal Title As String, ByVal Text As String)
-        Dim Box As Form = Nothing
-        WaitFor(Function()
-                    Box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.Text = Title)
-                    Return Box IsNot Nothing
-                End Function, Title)
-        OnUi(Sub()
-                 Box.Controls.OfType(Of TextBox)().Single().Text = Text
-                 Box.AcceptButton.PerformClick()
-             End Sub)
-        WaitFor(Function() OnUi(Function() Not Box.Visible), Title & " to close")
+        Dim Box As Form = WaitForForm(Of Form)(Title)
+        CloseWith(Box, Sub()
+                           Box.Controls.OfType(Of TextBox)().Single().Text = Text
+                           Box.AcceptButton.PerformClick()
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Answers a dialog on the UI thread and waits until its ShowDialog has returned, so that the
+    ''' next step does not run inside the dialog's own loop or answer it a second time.
+    ''' </summary>
+    Public Sub CloseWith(ByVal Dialog As Form, ByVal Answer As Action)
+        OnUi(Answer)
+        WaitFor(Function() OnUi(Function() Not Dialog.Modal), "the dialog to close")
     End Sub
 End Module

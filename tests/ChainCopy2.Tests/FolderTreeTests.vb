@@ -24,7 +24,7 @@ Public Class FolderTreeTests
         ClickNode(Tree, PC1)
         Assert.Equal({"\\PC1\share1", "\\PC1\share2"}, OnUi(Function() PC1.Nodes.Cast(Of TreeNode).Select(Function(n) n.Name).OrderBy(Function(t) t).ToArray()))
         Assert.Equal("share1", OnUi(Function() PC1.Nodes.Cast(Of TreeNode).Single(Function(n) n.Name = "\\PC1\share1").Text))
-        OnUi(Sub() Tree.Button2.PerformClick())
+        CloseWith(Tree, Sub() Tree.Button2.PerformClick())
         Quit()
     End Sub
 
@@ -42,8 +42,7 @@ Public Class FolderTreeTests
                 Node = OnUi(Function() Node.Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = Text))
                 ClickNode(Tree, Node)
             Next
-            OnUi(Sub() Tree.Button1.PerformClick())
-            WaitFor(Function() Tree.IsDisposed, "Form4 to close")
+            CloseWith(Tree, Sub() Tree.Button1.PerformClick())
             Assert.Equal({Path.Combine(Home, Name, "dest"), "dest"}, OnUi(Function() {CStr(f.BoxPanel(0).Label_SavePath.Tag), f.BoxPanel(0).Label_SavePath.Text}))
 
             ' Opened again, the tree shows the folder it saved.
@@ -70,8 +69,7 @@ Public Class FolderTreeTests
             Raise(Tree.Button3, "PerformClick", True)
             AnswerInputBox("サブフォルダ名の入力", "keep")
             WaitFor(Function() OnUi(Function() Tree.TreeView1.SelectedNode.Text) = "keep", "the second subfolder")
-            OnUi(Sub() Tree.Button1.PerformClick())
-            WaitFor(Function() Tree.IsDisposed, "Form4 to close")
+            CloseWith(Tree, Sub() Tree.Button1.PerformClick())
             Assert.Equal(Path.Combine(Home, Name, "dest") & "\keep", OnUi(Function() CStr(f.BoxPanel(0).Label_SavePath.Tag)))
             Quit()
         Finally

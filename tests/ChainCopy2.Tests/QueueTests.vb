@@ -2,11 +2,10 @@
 Public Class QueueTests
     Private Shared Sub Answer(Of T As Form)(ByVal Pick As Func(Of T, Button), Optional ByVal ForTheRest As Boolean = False)
         Dim Dialog As T = WaitForForm(Of T)()
-        OnUi(Sub()
-                 If TypeOf Dialog Is ChainCopy2.Form5 Then CType(CObj(Dialog), ChainCopy2.Form5).CheckBox1.Checked = ForTheRest
-                 Pick(Dialog).PerformClick()
-             End Sub)
-        WaitFor(Function() Dialog.IsDisposed, "the dialog to close")
+        CloseWith(Dialog, Sub()
+                              If TypeOf Dialog Is ChainCopy2.Form5 Then CType(CObj(Dialog), ChainCopy2.Form5).CheckBox1.Checked = ForTheRest
+                              Pick(Dialog).PerformClick()
+                          End Sub)
     End Sub
 
     Private Shared Function Texts(ByVal Box As ChainCopy2.UserControl1) As String()
@@ -91,10 +90,10 @@ Public Class QueueTests
             OnUi(Sub() Box.ListView1.Items(0).Selected = True)
             Raise(Box, "ToolStripMenuItem_clear_Click", True)
             Dim Abort = WaitForForm(Of ChainCopy2.Form8)()
-            OnUi(Sub()
-                     f.CheckBox1.Checked = (Target = "2big.bin")
-                     If Target = "1big.bin" Then Abort.Button1.PerformClick() Else Abort.Button2.PerformClick()
-                 End Sub)
+            CloseWith(Abort, Sub()
+                                 f.CheckBox1.Checked = (Target = "2big.bin")
+                                 If Target = "1big.bin" Then Abort.Button1.PerformClick() Else Abort.Button2.PerformClick()
+                             End Sub)
             Dim Aborts As Integer = If(Target = "1big.bin", 1, 2)
             WaitFor(Function() OnUi(Function() Box.BoxSetting_ErrHistory.Length) >= 5 * Aborts, "the abort in the history")
         Next

@@ -26,11 +26,11 @@ Public Class SettingsTests
         ' An interval that is no whole number of seconds is refused with a message.
         Raise(Settings.Button_Add, "PerformClick", True)
         CloseMessage("追加できません")
-        OnUi(Sub()
-                 Assert.Equal(2, Settings.ListView1.Items.Count)
-                 Settings.ListView1.Items(1).Checked = False
-                 Settings.Button1.PerformClick()
-             End Sub)
+        CloseWith(Settings, Sub()
+                                Assert.Equal(2, Settings.ListView1.Items.Count)
+                                Settings.ListView1.Items(1).Checked = False
+                                Settings.Button1.PerformClick()
+                            End Sub)
         OnUi(Sub()
                  Assert.Equal(2, f.BoxPanel.Length)
                  Assert.Same(Kept, f.BoxPanel(0))
@@ -42,14 +42,14 @@ Public Class SettingsTests
         Assert.Equal({"True|=|コマンドラインの実行|=|touch|-|/tmp/x|-|64", "False|=|インターバル|=|5"}, ChainCopy2.Module1.EndCommand)
 
         Settings = OpenDialog(Of ChainCopy2.Form2)(f.ToolStripMenuItem_Setting, "PerformClick")
-        OnUi(Sub()
-                 Assert.Equal(2, Settings.ListView1.Items.Count)
-                 Settings.NumericUpDown_X.Value = 3
-                 Settings.CheckBox_FastCopy.Checked = False
-                 Settings.ListView1.Items(0).Selected = True
-                 Settings.Button_Delete.PerformClick()
-                 Settings.Button2.PerformClick()
-             End Sub)
+        CloseWith(Settings, Sub()
+                                Assert.Equal(2, Settings.ListView1.Items.Count)
+                                Settings.NumericUpDown_X.Value = 3
+                                Settings.CheckBox_FastCopy.Checked = False
+                                Settings.ListView1.Items(0).Selected = True
+                                Settings.Button_Delete.PerformClick()
+                                Settings.Button2.PerformClick()
+                            End Sub)
         Assert.Equal(2, OnUi(Function() f.BoxPanel.Length))
         Assert.Equal(1, ChainCopy2.Module1.UseFastCopy)
         Assert.Equal(2, ChainCopy2.Module1.EndCommand.Count)

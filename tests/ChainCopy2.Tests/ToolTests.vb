@@ -8,19 +8,19 @@ Public Class ToolTests
         Dim Box = f.BoxPanel(0)
 
         Dim Settings = OpenDialog(Of ChainCopy2.Form3)(Box.Button1, "PerformClick")
-        OnUi(Sub()
-                 Assert.Equal("ボックス1の設定", Settings.Text)
-                 Settings.ComboBox_differential.SelectedIndex = 4
-                 Settings.Button2.PerformClick()
-             End Sub)
+        CloseWith(Settings, Sub()
+                                Assert.Equal("ボックス1の設定", Settings.Text)
+                                Settings.ComboBox_differential.SelectedIndex = 4
+                                Settings.Button2.PerformClick()
+                            End Sub)
         Assert.Equal(0, OnUi(Function() Box.BoxSetting_differential))
 
         Settings = OpenDialog(Of ChainCopy2.Form3)(Box.Button1, "PerformClick")
-        OnUi(Sub()
-                 Settings.ComboBox_Doing.SelectedIndex = 1
-                 Settings.CheckBox_verify.Checked = True
-                 Settings.Button1.PerformClick()
-             End Sub)
+        CloseWith(Settings, Sub()
+                                Settings.ComboBox_Doing.SelectedIndex = 1
+                                Settings.CheckBox_verify.Checked = True
+                                Settings.Button1.PerformClick()
+                            End Sub)
         Assert.Equal({1, 1}, OnUi(Function() {Box.BoxSetting_Doing, Box.BoxSetting_verify}))
         DropFiles(Box, Path.Combine(Src, "a.bin"))
         RunQueue(Box)
@@ -50,12 +50,11 @@ Public Class ToolTests
         Dim Settings = OpenDialog(Of ChainCopy2.Form3)(Box.Button1, "PerformClick")
         ' Form6 opens in its settings mode and builds the command, -4 included, from its fields.
         Dim Encode = OpenDialog(Of ChainCopy2.Form6)(Settings.Button_Video, "PerformClick")
-        OnUi(Sub() Encode.Button1.PerformClick())
-        WaitFor(Function() Encode.IsDisposed, "Form6 to close")
-        OnUi(Sub()
-                 Settings.ComboBox_Doing.SelectedIndex = 2
-                 Settings.Button1.PerformClick()
-             End Sub)
+        CloseWith(Encode, Sub() Encode.Button1.PerformClick())
+        CloseWith(Settings, Sub()
+                                Settings.ComboBox_Doing.SelectedIndex = 2
+                                Settings.Button1.PerformClick()
+                            End Sub)
         Assert.Contains(" -f mp4 -4 ", OnUi(Function() Box.BoxSetting_Video_CommandText))
 
         DropFiles(Box, Path.Combine(Src, "clip.y4m"))
