@@ -640,7 +640,7 @@ Public Class Form1
     ''' Recursive. Send_Size is what was already counted outside this folder, so interim displays
     ''' show a running total. Send_RefrashTime is ByRef, so the 300 ms limit holds across the whole
     ''' recursion. Example: a parent with 10 bytes in files passes 10 plus its own Send_Size to each
-    ''' child.
+    ''' child. A folder that can't be listed, or is gone, counts what was read of it before.
     ''' </summary>
     Public Function GetDirectorySize(ByVal dirInfo As DirectoryInfo, ByVal Send_ListViewSubItem As ListViewItem.ListViewSubItem, ByRef Send_RefrashTime As Integer, Optional ByRef Send_Size As Long = 0) As Long
         Dim fileSize As Long
@@ -649,17 +649,20 @@ Public Class Form1
         Dim di As DirectoryInfo
 
         fileSize = 0
-        For Each fi In dirInfo.GetFiles()
-            fileSize += fi.Length
+        Try
+            For Each fi In dirInfo.GetFiles()
+                fileSize += fi.Length
 
-            If GetTickCount() - Send_RefrashTime >= 300 Then
-                GetFolderSizeRefresh_Change(fileSize + Send_Size, Send_ListViewSubItem)
-                Send_RefrashTime = GetTickCount()
-            End If
-        Next
-        For Each di In dirInfo.GetDirectories()
-            fileSize += GetDirectorySize(di, Send_ListViewSubItem, Send_RefrashTime, fileSize + Send_Size)
-        Next
+                If GetTickCount() - Send_RefrashTime >= 300 Then
+                    GetFolderSizeRefresh_Change(fileSize + Send_Size, Send_ListViewSubItem)
+                    Send_RefrashTime = GetTickCount()
+                End If
+            Next
+            For Each di In dirInfo.GetDirectories()
+                fileSize += GetDirectorySize(di, Send_ListViewSubItem, Send_RefrashTime, fileSize + Send_Size)
+            Next
+        Catch ex As Exception
+        End Try
 
         Return fileSize
     End Function
@@ -935,6 +938,7 @@ Public Class Form1
         Dim vidst1 As String
         Dim vidst2 As String
         Dim CreateFolderCount As Integer
+        Dim SizeThread As Thread
 
         Try
             CopyThreadRefresh_Start()
@@ -1008,8 +1012,9 @@ Public Class Form1
                     BackgroundThred_GetFolderSize_ListViewSubItem = CopyThreadListViewItem.SubItems.Item(2)
                     BackgroundThred_GetFolderSize = New Thread(AddressOf GetFolderSize)
                     BackgroundThred_GetFolderSize.IsBackground = True
-                    BackgroundThred_GetFolderSize.Start()
-                    If BackgroundThred_GetFolderSize IsNot Nothing Then BackgroundThred_GetFolderSize.Join()
+                    SizeThread = BackgroundThred_GetFolderSize
+                    SizeThread.Start()
+                    SizeThread.Join()
                 End If
                 Try
                     CopyThreadFolderSize = CLng(CopyThreadListViewItem.SubItems.Item(2).Text)
@@ -1795,6 +1800,11 @@ Exit6Next:
                     CopyThreadEnd_Change("breaked", CopyThreadBoxIndex, CopyThreadListViewItem)
                 End If
             End If
+        Catch ex As Exception
+            ' A source that can't be read, or is gone by its turn, fails the item and the chain
+            ' goes on.
+            BackgroundThred_Copy = Nothing
+            CopyThreadEnd_Change("failed", CopyThreadBoxIndex, CopyThreadListViewItem)
         End Try
     End Sub
 
@@ -2190,10 +2200,10 @@ Exit6Next:
 
                         ElseIf EndCommandStr2(1) = "Windowsの終了" Then
 
-                            ' The form closes after the shutdown request, which also runs
-                            ' FormClosing and writes the ini.
+                            ' The form closes after the shutdown request, on its own thread, which
+                            ' also runs FormClosing and writes the ini.
                             ShutdownMessage()
-                            Me.Close()
+                            Me.Invoke(New MethodInvoker(AddressOf Me.Close))
 
                         ElseIf EndCommandStr2(1) = "Windowsのスリープ" Then
 
@@ -2221,6 +2231,10 @@ Exit6Next:
             BackgroundThred_EndCommand = Nothing
 
         Catch tae As Threading.ThreadAbortException
+            BackgroundThred_EndCommand = Nothing
+        Catch ex As Exception
+            ' An entry that can't run (a sound file gone, a flag or interval that is no value)
+            ' ends the end commands.
             BackgroundThred_EndCommand = Nothing
         End Try
     End Sub
@@ -2298,6 +2312,8 @@ Exit6Next:
         frc.Trimming = StringTrimming.EllipsisCharacter
 
         g.DrawString(StatusStrip2Text, StatusStrip2.Font, SystemBrushes.ControlText, ServiceMsgBoxX, ServiceMsgBoxY + 1, frc)
+        frc.Dispose()
+        If e Is Nothing Then g.Dispose()
 
         StatusStrip2.ResumeLayout(False)
     End Sub
@@ -2339,6 +2355,8 @@ Exit6Next:
         frc.Trimming = StringTrimming.EllipsisCharacter
 
         g.DrawString(StatusStrip1Text, StatusStrip1.Font, SystemBrushes.ControlText, ServiceMsgBoxX, ServiceMsgBoxY + 1, frc)
+        frc.Dispose()
+        If e Is Nothing Then g.Dispose()
 
         StatusStrip1.ResumeLayout(False)
     End Sub

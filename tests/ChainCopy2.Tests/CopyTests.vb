@@ -81,6 +81,26 @@ Public Class CopyTests
         RunQueue(f.BoxPanel(0))
         Assert.Equal({"失敗", "成功", "成功", "成功"}, HistoryRows(f.BoxPanel(0)).Select(Function(r) r(0)))
         Assert.Equal("!  4", OnUi(Function() f.BoxPanel(0).Label_ErrSort.Text))
+
+        ' A folder gone before its turn to be sized, and a file of a folder gone while the folder
+        ' is copied (the copy waits after its first chunk), each fail that item alone.
+        Dim Big() As String = {Path.Combine(Src, "dir", "a.bin"), Path.Combine(Src, "dir", "b.bin")}
+        MakeFile(Big(0), 3000000)
+        MakeFile(Big(1), 3000000, 2)
+        Directory.CreateDirectory(Path.Combine(Src, "gone"))
+        OnUi(Sub()
+                 f.CheckBox1.Checked = False
+                 f.BoxPanel(0).ListView1_DragDrop2({Path.Combine(Src, "dir"), Path.Combine(Src, "gone")})
+                 Directory.Delete(Path.Combine(Src, "gone"))
+             End Sub)
+        OnUi(Sub()
+                 f.CheckBox1.Checked = True
+                 f.CheckBox1.Checked = False
+             End Sub)
+        WaitFor(Function() Big.Any(Function(b) File.Exists(Path.Combine(Dest, "dir", Path.GetFileName(b)))), "the first chunk")
+        File.Delete(Big.First(Function(b) Not File.Exists(Path.Combine(Dest, "dir", Path.GetFileName(b)))))
+        RunQueue(f.BoxPanel(0))
+        Assert.Equal({"失敗", "失敗", "失敗", "成功", "成功", "成功"}, HistoryRows(f.BoxPanel(0)).Select(Function(r) r(0)))
         Quit()
     End Sub
 

@@ -58,9 +58,13 @@ Public Class EndCommandTests
         End Using
         Dim Played As String = Path.Combine(Work, "played.raw")
         Environment.SetEnvironmentVariable("WINSTUB_SOUND", Played)
+        ' A sound file gone since it was set ends the end commands; the program goes on.
         RunWith(Command("True", "音を鳴らす", Wave),
-                Command("True", "コマンドラインの実行", "touch|-|" & Path.Combine(Work, "after") & "|-|32"))
+                Command("True", "コマンドラインの実行", "touch|-|" & Path.Combine(Work, "after") & "|-|32"),
+                Command("True", "音を鳴らす", Path.Combine(Work, "gone.wav")))
         WaitFor(Function() File.Exists(Path.Combine(Work, "after")), "the command after the sound")
+        Dim EndCommands = GetType(ChainCopy2.Form1).GetField("BackgroundThred_EndCommand", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        WaitFor(Function() OnUi(Function() EndCommands.GetValue(Main) Is Nothing), "the end commands to end")
         ' ALSA passes the samples on in periods: what reached the device is the start of the data.
         Dim Samples() As Byte = File.ReadAllBytes(Played)
         Assert.NotEmpty(Samples)
