@@ -1050,7 +1050,7 @@ Public Class Form1
                     If FileTime1 = 1 Then
                         cp_FileTime1 = System.IO.File.GetCreationTime(LoadFile)
                     End If
-                    If FileTime2 = 1 Then
+                    If FileTime2 = 1 OrElse differential = 4 OrElse differential = 5 OrElse differential = 6 Then
                         cp_FileTime2 = System.IO.File.GetLastWriteTime(LoadFile)
                     End If
                     If FileTime3 = 1 Then
@@ -1100,7 +1100,7 @@ Public Class Form1
                                 End If
                             End If
                             ' Modes 4 to 6 compare against cp_FileTime2, which is read from the
-                            ' source only when FileTime2 is 1.
+                            ' source in these modes even when FileTime2 is 0.
                             If differential = 4 OrElse differential = 5 OrElse differential = 6 Then
                                 DifferentialCopy_CheckFileTime = System.IO.File.GetLastWriteTime(SaveFileOnly)
                             End If
@@ -1155,8 +1155,8 @@ Public Class Form1
 
                 ' GetCopyThreadRefresh_Dialog_Check takes GetForm5Check after each dialog call.
                 ' Once it holds anything other than -1, that value is used for every later file
-                ' without looking at the destination or asking again. It goes back to -1 at a
-                ' fresh start, when the queue finishes, or when a break arrives while stopped.
+                ' whose destination exists, without asking again. It goes back to -1 at a fresh
+                ' start, when the queue finishes, or when a break arrives while stopped.
                 If GetCopyThreadRefresh_Dialog_Check = -1 Then
                     OKcheckVerify = -1
                     If ifDir = 0 Then
@@ -1179,8 +1179,10 @@ Public Class Form1
                             OKcheckVerify = GetCopyThreadRefresh_Dialog
                         End If
                     End If
-                Else
+                ElseIf System.IO.File.Exists(SaveFileOnly) = True Then
                     OKcheckVerify = GetCopyThreadRefresh_Dialog_Check
+                Else
+                    OKcheckVerify = -1
                 End If
 
                 'フォルダーを作る
@@ -1291,9 +1293,15 @@ VerifyRetry:
                                         If buff(bi) <> buffz(bi) Then
                                             ' CopySave is zeroed once per file, so the three
                                             ' attempts are shared by all chunks of that file. The
-                                            ' third mismatch ends the item as "verifyerr".
+                                            ' third mismatch ends the item as "verifyerr". A retry
+                                            ' first cuts the bad chunk off the target, so the chunk
+                                            ' is written again in its place.
                                             CopySave += 1
                                             If CopySave < 3 Then
+                                                sr2.Close()
+                                                sr2 = New System.IO.FileStream(SaveFileOnly, FileMode.Open, FileAccess.Write)
+                                                sr2.SetLength(SeekStartLng)
+                                                sr2.Seek(SeekStartLng, SeekOrigin.Begin)
                                                 GoTo VerifyRetry
                                             End If
                                             BackgroundThred_Copy = Nothing

@@ -122,11 +122,12 @@ Public Class CopyTests
         Pair(Dests(1), "older", 100, Old, 100, Later)
         Pair(Dests(2), "same", 100, Old, 100, Old)
         Pair(Dests(2), "otherTime", 100, Later, 100, Old)
-        ' Mode 2 copies a larger source, 4 a later one, 6 one whose size or time differs.
+        ' Mode 2 copies a larger source, 4 a later one, 6 one whose size or time differs; 4 and 6
+        ' compare the times even when the box does not copy them.
         Dim f = Start({"BOX_NUMBER_X=3", "BOX_NUMBER_Y=1",
                        "[00]SAVEPATH=" & Dests(0), "[00]DIFFERENTIAL=2", "[00]CONFIRM=1",
-                       "[01]SAVEPATH=" & Dests(1), "[01]DIFFERENTIAL=4", "[01]CONFIRM=1",
-                       "[02]SAVEPATH=" & Dests(2), "[02]DIFFERENTIAL=6", "[02]CONFIRM=1"})
+                       "[01]SAVEPATH=" & Dests(1), "[01]DIFFERENTIAL=4", "[01]CONFIRM=1", "[01]FILE_UPDATETIME_COPY=0",
+                       "[02]SAVEPATH=" & Dests(2), "[02]DIFFERENTIAL=6", "[02]CONFIRM=1", "[02]FILE_UPDATETIME_COPY=0"})
         DropFiles(f.BoxPanel(0), Path.Combine(Src, "larger"), Path.Combine(Src, "smaller"))
         DropFiles(f.BoxPanel(1), Path.Combine(Src, "newer"), Path.Combine(Src, "older"))
         DropFiles(f.BoxPanel(2), Path.Combine(Src, "same"), Path.Combine(Src, "otherTime"))

@@ -58,6 +58,15 @@ Public Class QueueTests
         WaitFor(Function() Texts(f.BoxPanel(1)).SequenceEqual({"△スキップ", "△スキップ"}), "both skipped")
         Assert.Equal("old", File.ReadAllText(Path.Combine(SkipDest, "a.bin")))
         Assert.Equal("old", File.ReadAllText(Path.Combine(SkipDest, "b.bin")))
+
+        ' Skip for the rest passes over the files already there, and copies a new one.
+        MakeFile(Path.Combine(Src, "new.bin"), 500)
+        File.WriteAllText(Path.Combine(Dest, "a.bin"), "old")
+        DropFiles(f.BoxPanel(0), Path.Combine(Src, "a.bin"), Path.Combine(Src, "new.bin"))
+        Answer(Of ChainCopy2.Form5)(Function(q) q.Button2, True)
+        WaitFor(Function() Texts(f.BoxPanel(0)).All(Function(t) t Like "△*"), "the box's run to end")
+        Assert.Equal("old", File.ReadAllText(Path.Combine(Dest, "a.bin")))
+        Assert.Equal(File.ReadAllBytes(Path.Combine(Src, "new.bin")), File.ReadAllBytes(Path.Combine(Dest, "new.bin")))
         Quit()
     End Sub
 
