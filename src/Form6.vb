@@ -8,8 +8,7 @@ Public Class Form6
   End Sub
   ''' <summary>
   ''' Stays 1 while Form6_Load fills the controls, so the change handlers that test it skip
-  ''' CommandRefrash. The encoder radio handlers and Video_RadioButton1_CheckedChanged do not test
-  ''' it.
+  ''' CommandRefrash. Video_RadioButton1_CheckedChanged does not test it.
   ''' </summary>
   Private Form6_Load_On As Integer = 1
 
@@ -32,15 +31,14 @@ Public Class Form6
     Video_TrackBar1.Value = Form1.BoxPanel(Me.Tag).BoxSetting_Video_QL
     Video_TextBox2.Text = Form1.BoxPanel(Me.Tag).BoxSetting_Video_QL
     Video_TextBox4.Text = Form1.BoxPanel(Me.Tag).BoxSetting_Video_BitRate
-    ' Gives the deinterlace list a selection before the encoder radios can trigger CommandRefrash.
-    ' The saved index is applied later.
+    ' Gives the deinterlace list a selection. The saved index is applied later.
     Video_ComboBox2.SelectedIndex = 0
 
 
     Dim index As Integer
 
-    ' Choosing H264(QSV) or H265 here raises RadioButton1_CheckedChanged, which calls
-    ' CommandRefrash even though Form6_Load_On is still 1.
+    ' Choosing H264(QSV) or H265 here raises RadioButton1_CheckedChanged, which leaves the command
+    ' alone while Form6_Load_On is still 1.
     Select Case Form1.BoxPanel(Me.Tag).BoxSetting_Video_encoder
       Case "H264(QSV)"
         RadioButton2.Checked = True
@@ -340,13 +338,13 @@ Public Class Form6
     End If
   End Sub
 
-  Private Sub Video_ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Video_ComboBox1.SelectedIndexChanged
+  Private Sub Video_ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Video_ComboBox1.SelectedIndexChanged, Video_ComboBox1.TextChanged
     If Form6_Load_On = 0 Then
       CommandRefrash()
     End If
   End Sub
 
-  Private Sub Video_ComboBox3_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Video_ComboBox3.SelectedIndexChanged
+  Private Sub Video_ComboBox3_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Video_ComboBox3.SelectedIndexChanged, Video_ComboBox3.TextChanged
     If Form6_Load_On = 0 Then
       CommandRefrash()
     End If
@@ -370,19 +368,19 @@ Public Class Form6
     End If
   End Sub
 
-  Private Sub VideoAudio_ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles VideoAudio_ComboBox1.SelectedIndexChanged
+  Private Sub VideoAudio_ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles VideoAudio_ComboBox1.SelectedIndexChanged, VideoAudio_ComboBox1.TextChanged
     If Form6_Load_On = 0 Then
       CommandRefrash()
     End If
   End Sub
 
-  Private Sub VideoAudio_ComboBox2_SelectedIndexChanged(sender As Object, e As EventArgs) Handles VideoAudio_ComboBox2.SelectedIndexChanged
+  Private Sub VideoAudio_ComboBox2_SelectedIndexChanged(sender As Object, e As EventArgs) Handles VideoAudio_ComboBox2.SelectedIndexChanged, VideoAudio_ComboBox2.TextChanged
     If Form6_Load_On = 0 Then
       CommandRefrash()
     End If
   End Sub
 
-  Private Sub VideoAudio_ComboBox3_SelectedIndexChanged(sender As Object, e As EventArgs) Handles VideoAudio_ComboBox3.SelectedIndexChanged
+  Private Sub VideoAudio_ComboBox3_SelectedIndexChanged(sender As Object, e As EventArgs) Handles VideoAudio_ComboBox3.SelectedIndexChanged, VideoAudio_ComboBox3.TextChanged
     If Form6_Load_On = 0 Then
       CommandRefrash()
     End If
@@ -415,7 +413,9 @@ Public Class Form6
         Video_ComboBox4.Visible = True
         Video_ComboBox5.Visible = False
     End Select
-    CommandRefrash()
+    If Form6_Load_On = 0 Then
+      CommandRefrash()
+    End If
   End Sub
 
 End Class

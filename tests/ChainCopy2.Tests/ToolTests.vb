@@ -4,10 +4,14 @@ Public Class ToolTests
     Public Sub Form3MoveMakesTheNextRunMoveAndCancelChangesNothing()
         Dim Src As String = NewDir(), Dest As String = NewDir()
         MakeFile(Path.Combine(Src, "a.bin"), 100)
-        Dim f = Start(OneBox(Dest))
+        Dim f = Start(OneBox(Dest, "VIDEO_COMMAND_SELECT=1", "VIDEO_ENCODER=H265", "VIDEO_COMMAND=-i <LOADPATH> -o <SAVEPATH> -e x265"))
         Dim Box = f.BoxPanel(0)
 
         Dim Settings = OpenDialog(Of ChainCopy2.Form3)(Box.Button1, "PerformClick")
+        ' Form6 keeps a hand-written command, whatever encoder is chosen.
+        Dim Encode = OpenDialog(Of ChainCopy2.Form6)(Settings.Button_Video, "PerformClick")
+        CloseWith(Encode, Sub() Encode.Button1.PerformClick())
+        Assert.Equal("-i <LOADPATH> -o <SAVEPATH> -e x265", OnUi(Function() Box.BoxSetting_Video_CommandText))
         CloseWith(Settings, Sub()
                                 Assert.Equal("ボックス1の設定", Settings.Text)
                                 Settings.ComboBox_differential.SelectedIndex = 4
@@ -48,14 +52,19 @@ Public Class ToolTests
         Dim Box = f.BoxPanel(0)
 
         Dim Settings = OpenDialog(Of ChainCopy2.Form3)(Box.Button1, "PerformClick")
-        ' Form6 opens in its settings mode and builds the command, -4 included, from its fields.
+        ' Form6 opens in its settings mode and builds the command, -4 included, from its fields,
+        ' a size typed in instead of picked among them too.
         Dim Encode = OpenDialog(Of ChainCopy2.Form6)(Settings.Button_Video, "PerformClick")
-        CloseWith(Encode, Sub() Encode.Button1.PerformClick())
+        CloseWith(Encode, Sub()
+                              Encode.Video_ComboBox1.Text = "320x240"
+                              Encode.Button1.PerformClick()
+                          End Sub)
         CloseWith(Settings, Sub()
                                 Settings.ComboBox_Doing.SelectedIndex = 2
                                 Settings.Button1.PerformClick()
                             End Sub)
         Assert.Contains(" -f mp4 -4 ", OnUi(Function() Box.BoxSetting_Video_CommandText))
+        Assert.Contains(" -w 320 -l 240 ", OnUi(Function() Box.BoxSetting_Video_CommandText))
 
         DropFiles(Box, Path.Combine(Src, "clip.y4m"))
         OnUi(Sub() f.CheckBox1.Checked = True)
