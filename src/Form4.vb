@@ -240,7 +240,7 @@ Public Class Form4
 
     Private Sub CheckBox1_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CheckBox1.CheckedChanged
         If CheckBox1.Checked = True Then
-            If Form4_Load_End = 1 Then
+            If Form4_Load_End = 1 AndAlso TreeView1.SelectedNode IsNot Nothing Then
                 TextBox1.Text = TreeView1.SelectedNode.Text
             End If
             TextBox1.Enabled = False
@@ -603,7 +603,7 @@ Public Class Form4
                     ' "D:\work\img".
                     Temp_Name = Strings.Left(select_TreeNode.Name, InStrRev(select_TreeNode.Name, select_TreeNode.Text) - 1) & FolderText
                 Else
-                    Temp_Name = select_TreeNode.Name & "\" & FolderText
+                    Temp_Name = select_TreeNode.Name.TrimEnd("\"c) & "\" & FolderText
                 End If
                 ' Only names already on disk are refused; the prompt then opens again.
                 If System.IO.Directory.Exists(Temp_Name) = True Then
@@ -641,11 +641,12 @@ Public Class Form4
 
         If e.KeyCode = System.Windows.Forms.Keys.Delete Then
             ' Only unsaved subfolder nodes can be deleted. The click logic then runs on the new
-            ' selection to refresh the buttons and the label.
+            ' selection to refresh the buttons and the label, as a double click does, so the new
+            ' selection is not expanded or collapsed.
             If select_TreeNode.Tag Is "CreateSubFolder" Then
 
                 TreeView1.SelectedNode.Remove()
-                TreeView1_NodeMouseClick(Nothing, Nothing)
+                TreeView1_NodeMouseClick2(Nothing, Nothing, 1)
             End If
         End If
     End Sub

@@ -206,8 +206,8 @@ Partial Public Class UserControl1
             ElseIf e.Data.GetDataPresent("FileContents") Then
 
                 'ドラッグされている場合
-                Dim files() As String = CType(e.Data.GetData(DataFormats.FileDrop, False), String())
-                Dim Str As String = files(0)
+                ' As in DragDrop, a FileContents drag names its path as text.
+                Dim Str As String = CStr(e.Data.GetData(DataFormats.Text, False))
 
                 Try
                     If (System.IO.File.GetAttributes(Str) And FileAttributes.Directory) = System.IO.FileAttributes.Directory Then
@@ -564,11 +564,10 @@ Partial Public Class UserControl1
                         If Form1.FileAddAllCount >= 1 Then
                             ' The target path and the size are read before Remove, because after
                             ' Remove index L of the live selection points at another row or past
-                            ' the end.
-                            Form1.FileAddAllCount -= 1 'クリック時の全てのファイルの数
-                            ' CLng throws on a size text that is not a plain number, and the Catch
-                            ' below then leaves this row in the list.
+                            ' the end. CLng throws on a size text that is not a plain number, and
+                            ' the Catch below then leaves this row in the list and in the count.
                             Form1.FileAddAllSize -= CLng(ListView1_MouseUp_Items(L).SubItems(2).Text) 'クリック時の全てのファイルのサイズ
+                            Form1.FileAddAllCount -= 1 'クリック時の全てのファイルの数
                         End If
                         ListView1_MouseUp_Items(L).Remove()
 
@@ -616,8 +615,8 @@ Partial Public Class UserControl1
                         End If
 
                         If Form1.FileAddAllCount >= 1 Then
-                            Form1.FileAddAllCount -= 1 'クリック時の全てのファイルの数
                             Form1.FileAddAllSize -= CLng(ListView1_MouseUp_Items(L).SubItems(2).Text) 'クリック時の全てのファイルのサイズ
+                            Form1.FileAddAllCount -= 1 'クリック時の全てのファイルの数
                         End If
                         ListView1_MouseUp_Items(L).Remove()
 
@@ -630,8 +629,8 @@ Partial Public Class UserControl1
                 Else
                     '標準削除
                     If Form1.FileAddAllCount >= 1 Then
-                        Form1.FileAddAllCount -= 1 'クリック時の全てのファイルの数
                         Form1.FileAddAllSize -= CLng(ListView1_MouseUp_Items(L).SubItems(2).Text) 'クリック時の全てのファイルのサイズ
+                        Form1.FileAddAllCount -= 1 'クリック時の全てのファイルの数
                     End If
                     ' A row that is not being copied is removed without confirmation.
                     ListView1_MouseUp_Items(L).Remove()

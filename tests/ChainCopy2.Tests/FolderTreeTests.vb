@@ -85,6 +85,18 @@ Public Class FolderTreeTests
         Dim e As New DragEventArgs(New DataObject(DataFormats.FileDrop, {Folder}), 0, 0, 0, DragDropEffects.All, DragDropEffects.All)
         OnUi(Sub() GetType(ChainCopy2.UserControl1).GetMethod("Label_SavePath_DragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.BoxPanel(0), New Object() {Nothing, e}))
         Assert.Equal({Folder, Path.GetFileName(Folder)}, OnUi(Function() {CStr(f.BoxPanel(0).Label_SavePath.Tag), f.BoxPanel(0).Label_SavePath.Text}))
+
+        ' A drag of file contents that names a folder as text is taken too.
+        Dim Other As String = NewDir()
+        Dim Contents As New DataObject()
+        Contents.SetData("FileContents", New MemoryStream())
+        Contents.SetData(DataFormats.Text, Other)
+        Dim e2 As New DragEventArgs(Contents, 0, 0, 0, DragDropEffects.All, DragDropEffects.None)
+        For Each Handler As String In {"Label_SavePath_DragEnter", "Label_SavePath_DragDrop"}
+            OnUi(Sub() GetType(ChainCopy2.UserControl1).GetMethod(Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.BoxPanel(0), New Object() {Nothing, e2}))
+        Next
+        Assert.Equal(DragDropEffects.Link, e2.Effect)
+        Assert.Equal(Other, OnUi(Function() CStr(f.BoxPanel(0).Label_SavePath.Tag)))
         Quit()
     End Sub
 End Class
