@@ -9,10 +9,12 @@ Module Module1
     Private Declare Function SetForegroundWindow Lib "user32" Alias "SetForegroundWindow" (ByVal hWnd As IntPtr) As Integer
     Private Declare Function GetForegroundWindow Lib "user32" Alias "GetForegroundWindow" () As IntPtr
     Private Declare Function SystemParametersInfo Lib "user32" Alias "SystemParametersInfoA" (ByVal uAction As Integer, ByVal uParam As Integer, ByVal lpvParam As Integer, ByVal fuWinIni As Integer) As Integer
+    ' The same call for a GET action, which writes the value where lpvParam points.
+    Private Declare Function SystemParametersInfoGet Lib "user32" Alias "SystemParametersInfoA" (ByVal uAction As Integer, ByVal uParam As Integer, ByRef lpvParam As Integer, ByVal fuWinIni As Integer) As Integer
     Private Const SPI_GETFOREGROUNDLOCKTIMEOUT = &H2000
     Private Const SPI_SETFOREGROUNDLOCKTIMEOUT = &H2001
 
-    Public Declare Sub Sleep Lib "kernel32.dll" Alias "Sleep" (ByVal dwMilliseconds As Long)
+    Public Declare Sub Sleep Lib "kernel32.dll" Alias "Sleep" (ByVal dwMilliseconds As Integer)
     Public Declare Function QueryPerformanceCounter Lib "kernel32.dll" Alias "QueryPerformanceCounter" (ByRef lpPerformanceCount As Long) As Long
     Public Declare Function QueryPerformanceFrequency Lib "kernel32.dll" Alias "QueryPerformanceFrequency" (ByRef lpFrequency As Long) As Long
     Public Declare Function GetTickCount Lib "kernel32.dll" Alias "GetTickCount" () As Integer
@@ -140,7 +142,7 @@ Module Module1
         ' Attaching this thread's input to the foreground thread lets SetForegroundWindow take
         ' effect. The attach must come before the call and the detach after it.
         AttachThreadInput(tid_form, tid_active, 1)
-        SystemParametersInfo(SPI_GETFOREGROUNDLOCKTIMEOUT, 0, pv, 0)
+        SystemParametersInfoGet(SPI_GETFOREGROUNDLOCKTIMEOUT, 0, pv, 0)
         SystemParametersInfo(SPI_SETFOREGROUNDLOCKTIMEOUT, 0, 0, 0)
 
         SetForegroundWindow(handle_form)

@@ -64,6 +64,7 @@ Module Module2
                 Ret = Icon.FromHandle(SmallIcon).ToBitmap()
                 Dim Size As Size = Ret.Size
                 Dim ret1 As Long = DestroyIcon(SmallIcon)
+                DestroyIcon(BigIcon)
             End If
         Catch
 
@@ -95,6 +96,7 @@ ErrorCatch:
 
 
             Ret = myIcon.ToBitmap()
+            DestroyIcon(shfi.hIcon)
         End If
 
         GetFileIcon = Ret
@@ -131,6 +133,7 @@ ErrorCatch:
             If BigIcon = 0 AndAlso SmallIcon = 0 Then
                 GoTo ErrorCatch
             Else
+                DestroyIcon(BigIcon)
                 SearchIcon = Icon.FromHandle(SmallIcon)
                 IconSize = SearchIcon.Size
                 SysIconArray(MaxDataCount) = SearchIcon
@@ -143,10 +146,13 @@ ErrorCatch:
 ErrorCatch:
         Try
             For i = 1 To 500
+                BigIcon = IntPtr.Zero
+                SmallIcon = IntPtr.Zero
                 WorkRet = ExtractIconEx(Path_File, i, BigIcon, SmallIcon, 1)
                 If BigIcon = 0 AndAlso SmallIcon = 0 Then
                     GoTo ErrorCatch2
                 Else
+                    DestroyIcon(BigIcon)
                     SearchIcon = Icon.FromHandle(SmallIcon)
                     ' The array grows by one slot for each icon found.
                     ReDim Preserve SysIconArray(MaxDataCount)
@@ -167,10 +173,13 @@ ErrorCatch2:
             Path_File = FolderNameChange(Path_System, "A") & "url.dll"
 
             For i = 0 To 20
+                BigIcon = IntPtr.Zero
+                SmallIcon = IntPtr.Zero
                 WorkRet = ExtractIconEx(Path_File, i, BigIcon, SmallIcon, 1)
                 If BigIcon = 0 AndAlso SmallIcon = 0 Then
                     GoTo ErrorCatch3
                 Else
+                    DestroyIcon(BigIcon)
                     SearchIcon = Icon.FromHandle(SmallIcon)
                     ReDim Preserve SysIconArray(MaxDataCount)
                     SysIconArray(MaxDataCount) = SearchIcon
@@ -183,13 +192,14 @@ ErrorCatch2:
 
 ErrorCatch3:
         Dim ret1 As Long
-        ' Starts at slot 1, so the icon in slot 0 is not added. Each icon is added before its
-        ' handle is destroyed.
+        ' Starts at slot 1, so the icon in slot 0 is not added; its handle is destroyed all the
+        ' same. Each icon is added before its handle is destroyed.
         For i = 1 To MaxDataCount - 1
             'ここから作成成功
             Form4.ImageList1.Images.Add(SysIconArray(i))
             ret1 = DestroyIcon(SysIconArray(i).Handle)
         Next
+        If MaxDataCount > 0 Then ret1 = DestroyIcon(SysIconArray(0).Handle)
 
     End Sub
 

@@ -23,7 +23,7 @@ static int64_t now_ns(void)
 int32_t GetTickCount(void) { return (int32_t)(uint32_t)(now_ns() / 1000000); }
 int64_t QueryPerformanceCounter(int64_t *count) { *count = now_ns(); return 1; }
 int64_t QueryPerformanceFrequency(int64_t *freq) { *freq = 1000000000; return 1; }
-void Sleep(int64_t ms) { usleep((useconds_t)(ms * 1000)); }
+void Sleep(int32_t ms) { usleep((useconds_t)(ms * 1000)); }
 
 /* user32: there is no Windows window manager here, so these change nothing. */
 int32_t GetWindowThreadProcessId(void *hwnd, int32_t *pid) { (void)hwnd; (void)pid; return 0; }
