@@ -66,16 +66,17 @@ Public Module App
     ''' <summary>Drops the paths on a box's list through the list's own drop handler.</summary>
     Public Sub DropFiles(ByVal Box As ChainCopy2.UserControl1, ByVal ParamArray Paths() As String)
         Dim e As New DragEventArgs(New DataObject(DataFormats.FileDrop, Paths), 0, 0, 0, DragDropEffects.All, DragDropEffects.All)
-        OnUi(Sub() GetType(ChainCopy2.UserControl1).GetMethod("ListView1_DragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Box, New Object() {Box.ListView1, e}))
+        Raise(Box, "ListView1_DragDrop", False, {Box.ListView1, e})
     End Sub
 
     ''' <summary>
     ''' Runs a form's own event handler (private ones too) on the UI thread as a click does. With
-    ''' Modal, it does not wait: the handler opens a dialog that the test then answers.
+    ''' Modal, it does not wait: the handler opens a dialog that the test then answers. Args, when
+    ''' given, are the handler's sender and event data.
     ''' </summary>
-    Public Sub Raise(ByVal Target As Object, ByVal Handler As String, Optional ByVal Modal As Boolean = False)
+    Public Sub Raise(ByVal Target As Object, ByVal Handler As String, Optional ByVal Modal As Boolean = False, Optional ByVal Args() As Object = Nothing)
         Dim Method = Target.GetType().GetMethod(Handler, Reflection.BindingFlags.FlattenHierarchy Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)
-        Dim Args() As Object = If(Method.GetParameters().Length = 0, New Object() {}, New Object() {Nothing, EventArgs.Empty})
+        If Args Is Nothing Then Args = If(Method.GetParameters().Length = 0, New Object() {}, New Object() {Nothing, EventArgs.Empty})
         Dim Work As Action = Sub() Method.Invoke(Target, Args)
         If Modal Then Main.BeginInvoke(Work) Else OnUi(Work)
     End Sub

@@ -2,10 +2,8 @@
 Public Class FolderTreeTests
     ''' <summary>Clicks a tree node as the user does, through the tree's own click handler.</summary>
     Private Shared Sub ClickNode(ByVal Tree As ChainCopy2.Form4, ByVal Node As TreeNode)
-        OnUi(Sub()
-                 Tree.TreeView1.SelectedNode = Node
-                 GetType(ChainCopy2.Form4).GetMethod("TreeView1_NodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tree, New Object() {Nothing, Nothing})
-             End Sub)
+        OnUi(Sub() Tree.TreeView1.SelectedNode = Node)
+        Raise(Tree, "TreeView1_NodeMouseClick", False, {Nothing, Nothing})
     End Sub
 
     <Fact>
@@ -62,7 +60,7 @@ Public Class FolderTreeTests
             WaitFor(Function() OnUi(Function() Tree.TreeView1.SelectedNode.Text) = "renamed", "the rename")
             Dim Pending = OnUi(Function() Tree.TreeView1.SelectedNode)
             Dim Dest = OnUi(Function() Pending.Parent)
-            OnUi(Sub() GetType(ChainCopy2.Form4).GetMethod("TreeView1_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tree, New Object() {Tree.TreeView1, New KeyEventArgs(Keys.Delete)}))
+            Raise(Tree, "TreeView1_KeyDown", False, {Tree.TreeView1, New KeyEventArgs(Keys.Delete)})
             Assert.Null(OnUi(Function() Pending.TreeView))
             ClickNode(Tree, Dest)
 
@@ -83,7 +81,7 @@ Public Class FolderTreeTests
         Dim f = Start(OneBox(Saved))
         WaitFor(Function() OnUi(Function() CStr(f.BoxPanel(0).Label_SavePath.Tag)) = Saved, "the saved destination")
         Dim e As New DragEventArgs(New DataObject(DataFormats.FileDrop, {Folder}), 0, 0, 0, DragDropEffects.All, DragDropEffects.All)
-        OnUi(Sub() GetType(ChainCopy2.UserControl1).GetMethod("Label_SavePath_DragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.BoxPanel(0), New Object() {Nothing, e}))
+        Raise(f.BoxPanel(0), "Label_SavePath_DragDrop", False, {Nothing, e})
         Assert.Equal({Folder, Path.GetFileName(Folder)}, OnUi(Function() {CStr(f.BoxPanel(0).Label_SavePath.Tag), f.BoxPanel(0).Label_SavePath.Text}))
 
         ' A drag of file contents that names a folder as text is taken too.
@@ -93,7 +91,7 @@ Public Class FolderTreeTests
         Contents.SetData(DataFormats.Text, Other)
         Dim e2 As New DragEventArgs(Contents, 0, 0, 0, DragDropEffects.All, DragDropEffects.None)
         For Each Handler As String In {"Label_SavePath_DragEnter", "Label_SavePath_DragDrop"}
-            OnUi(Sub() GetType(ChainCopy2.UserControl1).GetMethod(Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.BoxPanel(0), New Object() {Nothing, e2}))
+            Raise(f.BoxPanel(0), Handler, False, {Nothing, e2})
         Next
         Assert.Equal(DragDropEffects.Link, e2.Effect)
         Assert.Equal(Other, OnUi(Function() CStr(f.BoxPanel(0).Label_SavePath.Tag)))
