@@ -1,9 +1,9 @@
 Public Class Form8
-    Private Sub Form5_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub Form8_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Me.Dispose()
     End Sub
 
-    Private Sub Form5_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
+    Private Sub Form8_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
         Me.SuspendLayout()
 
         ' Me.Tag must hold the BoxPanel index before Load.
