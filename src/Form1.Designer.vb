@@ -27,12 +27,12 @@ Partial Class Form1
         Me.ToolStripMenuItem_Setting = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem_CPU = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem_Priority = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_RealTime = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_High = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_NormalA = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_Normal = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_NormalB = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_Low = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem_Priority_RealTime = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem_Priority_High = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem_Priority_NormalA = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem_Priority_Normal = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem_Priority_NormalB = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem_Priority_Low = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem_Core = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem_MostMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem_TopMost = New System.Windows.Forms.ToolStripMenuItem()
@@ -83,48 +83,48 @@ Partial Class Form1
         '
         'ToolStripMenuItem_Priority
         '
-        Me.ToolStripMenuItem_Priority.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem_ToolStripMenuItem_Priority_RealTime, Me.ToolStripMenuItem_ToolStripMenuItem_Priority_High, Me.ToolStripMenuItem_ToolStripMenuItem_Priority_NormalA, Me.ToolStripMenuItem_ToolStripMenuItem_Priority_Normal, Me.ToolStripMenuItem_ToolStripMenuItem_Priority_NormalB, Me.ToolStripMenuItem_ToolStripMenuItem_Priority_Low})
+        Me.ToolStripMenuItem_Priority.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem_Priority_RealTime, Me.ToolStripMenuItem_Priority_High, Me.ToolStripMenuItem_Priority_NormalA, Me.ToolStripMenuItem_Priority_Normal, Me.ToolStripMenuItem_Priority_NormalB, Me.ToolStripMenuItem_Priority_Low})
         Me.ToolStripMenuItem_Priority.Name = "ToolStripMenuItem_Priority"
         Me.ToolStripMenuItem_Priority.Size = New System.Drawing.Size(207, 26)
         Me.ToolStripMenuItem_Priority.Text = "優先度"
         '
-        'ToolStripMenuItem_ToolStripMenuItem_Priority_RealTime
+        'ToolStripMenuItem_Priority_RealTime
         '
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_RealTime.Name = "ToolStripMenuItem_ToolStripMenuItem_Priority_RealTime"
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_RealTime.Size = New System.Drawing.Size(155, 26)
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_RealTime.Text = "リアルタイム"
+        Me.ToolStripMenuItem_Priority_RealTime.Name = "ToolStripMenuItem_Priority_RealTime"
+        Me.ToolStripMenuItem_Priority_RealTime.Size = New System.Drawing.Size(155, 26)
+        Me.ToolStripMenuItem_Priority_RealTime.Text = "リアルタイム"
         '
-        'ToolStripMenuItem_ToolStripMenuItem_Priority_High
+        'ToolStripMenuItem_Priority_High
         '
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_High.Name = "ToolStripMenuItem_ToolStripMenuItem_Priority_High"
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_High.Size = New System.Drawing.Size(155, 26)
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_High.Text = "高"
+        Me.ToolStripMenuItem_Priority_High.Name = "ToolStripMenuItem_Priority_High"
+        Me.ToolStripMenuItem_Priority_High.Size = New System.Drawing.Size(155, 26)
+        Me.ToolStripMenuItem_Priority_High.Text = "高"
         '
-        'ToolStripMenuItem_ToolStripMenuItem_Priority_NormalA
+        'ToolStripMenuItem_Priority_NormalA
         '
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_NormalA.Name = "ToolStripMenuItem_ToolStripMenuItem_Priority_NormalA"
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_NormalA.Size = New System.Drawing.Size(155, 26)
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_NormalA.Text = "普通以上"
+        Me.ToolStripMenuItem_Priority_NormalA.Name = "ToolStripMenuItem_Priority_NormalA"
+        Me.ToolStripMenuItem_Priority_NormalA.Size = New System.Drawing.Size(155, 26)
+        Me.ToolStripMenuItem_Priority_NormalA.Text = "普通以上"
         '
-        'ToolStripMenuItem_ToolStripMenuItem_Priority_Normal
+        'ToolStripMenuItem_Priority_Normal
         '
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_Normal.Checked = True
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_Normal.CheckState = System.Windows.Forms.CheckState.Checked
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_Normal.Name = "ToolStripMenuItem_ToolStripMenuItem_Priority_Normal"
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_Normal.Size = New System.Drawing.Size(155, 26)
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_Normal.Text = "普通"
+        Me.ToolStripMenuItem_Priority_Normal.Checked = True
+        Me.ToolStripMenuItem_Priority_Normal.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.ToolStripMenuItem_Priority_Normal.Name = "ToolStripMenuItem_Priority_Normal"
+        Me.ToolStripMenuItem_Priority_Normal.Size = New System.Drawing.Size(155, 26)
+        Me.ToolStripMenuItem_Priority_Normal.Text = "普通"
         '
-        'ToolStripMenuItem_ToolStripMenuItem_Priority_NormalB
+        'ToolStripMenuItem_Priority_NormalB
         '
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_NormalB.Name = "ToolStripMenuItem_ToolStripMenuItem_Priority_NormalB"
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_NormalB.Size = New System.Drawing.Size(155, 26)
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_NormalB.Text = "普通以下"
+        Me.ToolStripMenuItem_Priority_NormalB.Name = "ToolStripMenuItem_Priority_NormalB"
+        Me.ToolStripMenuItem_Priority_NormalB.Size = New System.Drawing.Size(155, 26)
+        Me.ToolStripMenuItem_Priority_NormalB.Text = "普通以下"
         '
-        'ToolStripMenuItem_ToolStripMenuItem_Priority_Low
+        'ToolStripMenuItem_Priority_Low
         '
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_Low.Name = "ToolStripMenuItem_ToolStripMenuItem_Priority_Low"
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_Low.Size = New System.Drawing.Size(155, 26)
-        Me.ToolStripMenuItem_ToolStripMenuItem_Priority_Low.Text = "低"
+        Me.ToolStripMenuItem_Priority_Low.Name = "ToolStripMenuItem_Priority_Low"
+        Me.ToolStripMenuItem_Priority_Low.Size = New System.Drawing.Size(155, 26)
+        Me.ToolStripMenuItem_Priority_Low.Text = "低"
         '
         'ToolStripMenuItem_Core
         '
@@ -347,12 +347,12 @@ Partial Class Form1
     Friend WithEvents ToolStripMenuItem_CPU As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem_Priority As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem_Core As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem_ToolStripMenuItem_Priority_High As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem_ToolStripMenuItem_Priority_Normal As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem_ToolStripMenuItem_Priority_Low As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem_ToolStripMenuItem_Priority_RealTime As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem_ToolStripMenuItem_Priority_NormalA As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem_ToolStripMenuItem_Priority_NormalB As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_Priority_High As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_Priority_Normal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_Priority_Low As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_Priority_RealTime As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_Priority_NormalA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_Priority_NormalB As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem_Timer As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem_Border As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem_MostMenu As System.Windows.Forms.ToolStripMenuItem

@@ -272,51 +272,51 @@ Public Class Form1
         ' A class not in this list ticks Normal.
         Select Case Process.GetCurrentProcess().PriorityClass
             Case ProcessPriorityClass.RealTime
-                ToolStripMenuItem_ToolStripMenuItem_Priority_RealTime.Checked = True
-                ToolStripMenuItem_ToolStripMenuItem_Priority_High.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_NormalA.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_Normal.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_NormalB.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_Low.Checked = False
+                ToolStripMenuItem_Priority_RealTime.Checked = True
+                ToolStripMenuItem_Priority_High.Checked = False
+                ToolStripMenuItem_Priority_NormalA.Checked = False
+                ToolStripMenuItem_Priority_Normal.Checked = False
+                ToolStripMenuItem_Priority_NormalB.Checked = False
+                ToolStripMenuItem_Priority_Low.Checked = False
             Case ProcessPriorityClass.High
-                ToolStripMenuItem_ToolStripMenuItem_Priority_RealTime.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_High.Checked = True
-                ToolStripMenuItem_ToolStripMenuItem_Priority_NormalA.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_Normal.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_NormalB.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_Low.Checked = False
+                ToolStripMenuItem_Priority_RealTime.Checked = False
+                ToolStripMenuItem_Priority_High.Checked = True
+                ToolStripMenuItem_Priority_NormalA.Checked = False
+                ToolStripMenuItem_Priority_Normal.Checked = False
+                ToolStripMenuItem_Priority_NormalB.Checked = False
+                ToolStripMenuItem_Priority_Low.Checked = False
             Case ProcessPriorityClass.AboveNormal
-                ToolStripMenuItem_ToolStripMenuItem_Priority_RealTime.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_High.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_NormalA.Checked = True
-                ToolStripMenuItem_ToolStripMenuItem_Priority_Normal.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_NormalB.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_Low.Checked = False
+                ToolStripMenuItem_Priority_RealTime.Checked = False
+                ToolStripMenuItem_Priority_High.Checked = False
+                ToolStripMenuItem_Priority_NormalA.Checked = True
+                ToolStripMenuItem_Priority_Normal.Checked = False
+                ToolStripMenuItem_Priority_NormalB.Checked = False
+                ToolStripMenuItem_Priority_Low.Checked = False
             Case ProcessPriorityClass.BelowNormal
-                ToolStripMenuItem_ToolStripMenuItem_Priority_RealTime.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_High.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_NormalA.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_Normal.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_NormalB.Checked = True
-                ToolStripMenuItem_ToolStripMenuItem_Priority_Low.Checked = False
+                ToolStripMenuItem_Priority_RealTime.Checked = False
+                ToolStripMenuItem_Priority_High.Checked = False
+                ToolStripMenuItem_Priority_NormalA.Checked = False
+                ToolStripMenuItem_Priority_Normal.Checked = False
+                ToolStripMenuItem_Priority_NormalB.Checked = True
+                ToolStripMenuItem_Priority_Low.Checked = False
             Case ProcessPriorityClass.Idle
-                ToolStripMenuItem_ToolStripMenuItem_Priority_RealTime.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_High.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_NormalA.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_Normal.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_NormalB.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_Low.Checked = True
+                ToolStripMenuItem_Priority_RealTime.Checked = False
+                ToolStripMenuItem_Priority_High.Checked = False
+                ToolStripMenuItem_Priority_NormalA.Checked = False
+                ToolStripMenuItem_Priority_Normal.Checked = False
+                ToolStripMenuItem_Priority_NormalB.Checked = False
+                ToolStripMenuItem_Priority_Low.Checked = True
             Case Else
-                ToolStripMenuItem_ToolStripMenuItem_Priority_RealTime.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_High.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_NormalA.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_Normal.Checked = True
-                ToolStripMenuItem_ToolStripMenuItem_Priority_NormalB.Checked = False
-                ToolStripMenuItem_ToolStripMenuItem_Priority_Low.Checked = False
+                ToolStripMenuItem_Priority_RealTime.Checked = False
+                ToolStripMenuItem_Priority_High.Checked = False
+                ToolStripMenuItem_Priority_NormalA.Checked = False
+                ToolStripMenuItem_Priority_Normal.Checked = True
+                ToolStripMenuItem_Priority_NormalB.Checked = False
+                ToolStripMenuItem_Priority_Low.Checked = False
         End Select
     End Sub
 
-    Private Sub ToolStripMenuItem_ToolStripMenuItem_Priority_Normal_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_ToolStripMenuItem_Priority_RealTime.Click, ToolStripMenuItem_ToolStripMenuItem_Priority_High.Click, ToolStripMenuItem_ToolStripMenuItem_Priority_NormalA.Click, ToolStripMenuItem_ToolStripMenuItem_Priority_Normal.Click, ToolStripMenuItem_ToolStripMenuItem_Priority_NormalB.Click, ToolStripMenuItem_ToolStripMenuItem_Priority_Low.Click
+    Private Sub ToolStripMenuItem_PriorityItems_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_Priority_RealTime.Click, ToolStripMenuItem_Priority_High.Click, ToolStripMenuItem_Priority_NormalA.Click, ToolStripMenuItem_Priority_Normal.Click, ToolStripMenuItem_Priority_NormalB.Click, ToolStripMenuItem_Priority_Low.Click
         Dim Send_Priority As String
         Send_Priority = CType(sender, ToolStripMenuItem).Name
         PriorityChange(Send_Priority)

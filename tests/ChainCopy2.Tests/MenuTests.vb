@@ -40,7 +40,7 @@ Public Class MenuTests
                  Assert.Equal(FormBorderStyle.None, f.FormBorderStyle)
                  Assert.True(f.ToolStripMenuItem_Close.Available)
                  Assert.True(f.ToolStripMenuItem_CommandMenu_Show.Checked)
-                 f.ToolStripMenuItem_ToolStripMenuItem_Priority_Normal.PerformClick()
+                 f.ToolStripMenuItem_Priority_Normal.PerformClick()
                  f.ToolStripMenuItem_BackMost.PerformClick()
                  f.ToolStripMenuItem_Border.PerformClick()
                  f.ToolStripMenuItem_CommandMenu_Hide.PerformClick()
