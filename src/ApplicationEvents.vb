@@ -9,7 +9,7 @@ Namespace My
 
         Private Sub MyApplication_Startup(ByVal sender As Object, ByVal e As Microsoft.VisualBasic.ApplicationServices.StartupEventArgs) Handles Me.Startup
             Dim i As Integer
-            Dim IistNo As String = Nothing
+            Dim ListNo As String = Nothing
             Dim Str As String
 
             AppPathGet()
@@ -51,11 +51,11 @@ Namespace My
             ' The keys run END_COMMAND00, END_COMMAND01, ... with no gap, as FormClosing writes them.
             Do
                 If i >= 10 Then
-                    IistNo = CStr(i)
+                    ListNo = CStr(i)
                 Else
-                    IistNo = "0" & CStr(i)
+                    ListNo = "0" & CStr(i)
                 End If
-                Str = INI.Read("END_COMMAND" & IistNo, Nothing)
+                Str = INI.Read("END_COMMAND" & ListNo, Nothing)
                 If Str Is Nothing Then Exit Do
                 EndCommand.Add(Str)
                 i += 1
@@ -63,12 +63,12 @@ Namespace My
 
             BoxPanelMake()
 
-            Dim BoxRead = Function(Key As String, Def As Object) INI.Read("[" & IistNo & "]" & Key, CStr(Def))
+            Dim BoxRead = Function(Key As String, Def As Object) INI.Read("[" & ListNo & "]" & Key, CStr(Def))
             For i = 0 To Form1.BoxPanel.Length - 1
                 If i >= 10 Then
-                    IistNo = CStr(i)
+                    ListNo = CStr(i)
                 Else
-                    IistNo = "0" & CStr(i)
+                    ListNo = "0" & CStr(i)
                 End If
                 With Form1.BoxPanel(i)
                     .ListView1.Columns.Item(0).Width = BoxRead("COLUMNS0_WIDTH", .ListView1.Columns.Item(0).Width)

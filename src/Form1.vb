@@ -67,7 +67,7 @@ Public Class Form1
 
     Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim i As Integer
-        Dim IistNo As String = Nothing
+        Dim ListNo As String = Nothing
         Dim x As Integer
 
         'スレッド終了
@@ -152,55 +152,55 @@ Public Class Form1
             ' Keys get two-digit indexes: 3 becomes "03" and 12 stays "12". From 100 on they get
             ' three digits.
             If i >= 10 Then
-                IistNo = CStr(i)
+                ListNo = CStr(i)
             Else
-                IistNo = "0" & CStr(i)
+                ListNo = "0" & CStr(i)
             End If
-            INI.Write(EndCommand(i), "END_COMMAND" & IistNo)
+            INI.Write(EndCommand(i), "END_COMMAND" & ListNo)
         Next
         INIFileStrEnd.Add("")
 
         'BOXの中身保存
         For x = 0 To BoxXsort * BoxYsort - 1
             If x >= 10 Then
-                IistNo = CStr(x)
+                ListNo = CStr(x)
             Else
-                IistNo = "0" & CStr(x)
+                ListNo = "0" & CStr(x)
             End If
-            INI.Write(CStr(BoxPanel(x).ListView1.Columns.Item(0).Width), "[" & IistNo & "]" & "COLUMNS0_WIDTH")
-            INI.Write(CStr(BoxPanel(x).ListView1.Columns.Item(1).Width), "[" & IistNo & "]" & "COLUMNS1_WIDTH")
-            INI.Write(CStr(BoxPanel(x).ListView1.Columns.Item(2).Width), "[" & IistNo & "]" & "COLUMNS2_WIDTH")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_LabelFolder), "[" & IistNo & "]" & "LABEL_FOLDER")
-            INI.Write(BoxPanel(x).Label_SavePath.Text, "[" & IistNo & "]" & "LABEL")
-            INI.Write(CStr(BoxPanel(x).Label_SavePath.Tag), "[" & IistNo & "]" & "SAVEPATH")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_FolderList_WIDTH), "[" & IistNo & "]" & "FOLDERLIST_WIDTH")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_FolderList_HEIGHT), "[" & IistNo & "]" & "FOLDERLIST_HEIGHT")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_FolderList_ARROWTOP), "[" & IistNo & "]" & "FOLDERLIST_ARROWTOP")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_Doing), "[" & IistNo & "]" & "DOING")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_confirm), "[" & IistNo & "]" & "CONFIRM")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_differential), "[" & IistNo & "]" & "DIFFERENTIAL")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_FileTime1), "[" & IistNo & "]" & "FILE_MAKETIME_COPY")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_FileTime2), "[" & IistNo & "]" & "FILE_UPDATETIME_COPY")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_FileTime3), "[" & IistNo & "]" & "FILE_ACCESSTIME_COPY")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_ReadOnlyCancel), "[" & IistNo & "]" & "FILE_READONLY_CANCEL")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_verify), "[" & IistNo & "]" & "VERIFY")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_CapDateCopy_FileTime1), "[" & IistNo & "]" & "CAPDATE_MAKETIME_COPY")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_CapDateCopy_FileTime2), "[" & IistNo & "]" & "CAPDATE_UPDATETIME_COPY")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_CapDateCopy_FileTime3), "[" & IistNo & "]" & "CAPDATE_ACCESSTIME_COPY")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_Video_Command_Select), "[" & IistNo & "]" & "VIDEO_COMMAND_SELECT")
-            INI.Write(BoxPanel(x).BoxSetting_Video_encoder, "[" & IistNo & "]" & "VIDEO_ENCODER")
-            INI.Write(BoxPanel(x).BoxSetting_Video_x264Preset, "[" & IistNo & "]" & "VIDEO_PRESET")
-            INI.Write(BoxPanel(x).BoxSetting_Video_x264qsvPreset, "[" & IistNo & "]" & "VIDEO_QSVPRESET")
-            INI.Write(BoxPanel(x).BoxSetting_Video_CommandText, "[" & IistNo & "]" & "VIDEO_COMMAND")
-            INI.Write(BoxPanel(x).BoxSetting_Video_Resolution, "[" & IistNo & "]" & "VIDEO_RESOLUTION")
-            INI.Write(BoxPanel(x).BoxSetting_Video_FrameRate, "[" & IistNo & "]" & "VIDEO_FRAMERATE")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_Video_Mode_Select), "[" & IistNo & "]" & "VIDEO_MODE_SERECT")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_Video_QL), "[" & IistNo & "]" & "VIDEO_QL")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_Video_BitRate), "[" & IistNo & "]" & "VIDEO_BITRATE")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_Video_DeIntelace), "[" & IistNo & "]" & "VIDEO_DEINTELACE")
-            INI.Write(CStr(BoxPanel(x).BoxSetting_VideoAudio_BitRate), "[" & IistNo & "]" & "VIDEOAUDIO_BITRATE")
-            INI.Write(BoxPanel(x).BoxSetting_VideoAudio_Channel, "[" & IistNo & "]" & "VIDEOAUDIO_CHANNEL")
-            INI.Write(BoxPanel(x).BoxSetting_VideoAudio_Frequency, "[" & IistNo & "]" & "VIDEOAUDIO_FREQUENCY")
+            INI.Write(CStr(BoxPanel(x).ListView1.Columns.Item(0).Width), "[" & ListNo & "]" & "COLUMNS0_WIDTH")
+            INI.Write(CStr(BoxPanel(x).ListView1.Columns.Item(1).Width), "[" & ListNo & "]" & "COLUMNS1_WIDTH")
+            INI.Write(CStr(BoxPanel(x).ListView1.Columns.Item(2).Width), "[" & ListNo & "]" & "COLUMNS2_WIDTH")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_LabelFolder), "[" & ListNo & "]" & "LABEL_FOLDER")
+            INI.Write(BoxPanel(x).Label_SavePath.Text, "[" & ListNo & "]" & "LABEL")
+            INI.Write(CStr(BoxPanel(x).Label_SavePath.Tag), "[" & ListNo & "]" & "SAVEPATH")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_FolderList_WIDTH), "[" & ListNo & "]" & "FOLDERLIST_WIDTH")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_FolderList_HEIGHT), "[" & ListNo & "]" & "FOLDERLIST_HEIGHT")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_FolderList_ARROWTOP), "[" & ListNo & "]" & "FOLDERLIST_ARROWTOP")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_Doing), "[" & ListNo & "]" & "DOING")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_confirm), "[" & ListNo & "]" & "CONFIRM")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_differential), "[" & ListNo & "]" & "DIFFERENTIAL")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_FileTime1), "[" & ListNo & "]" & "FILE_MAKETIME_COPY")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_FileTime2), "[" & ListNo & "]" & "FILE_UPDATETIME_COPY")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_FileTime3), "[" & ListNo & "]" & "FILE_ACCESSTIME_COPY")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_ReadOnlyCancel), "[" & ListNo & "]" & "FILE_READONLY_CANCEL")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_verify), "[" & ListNo & "]" & "VERIFY")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_CapDateCopy_FileTime1), "[" & ListNo & "]" & "CAPDATE_MAKETIME_COPY")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_CapDateCopy_FileTime2), "[" & ListNo & "]" & "CAPDATE_UPDATETIME_COPY")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_CapDateCopy_FileTime3), "[" & ListNo & "]" & "CAPDATE_ACCESSTIME_COPY")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_Video_Command_Select), "[" & ListNo & "]" & "VIDEO_COMMAND_SELECT")
+            INI.Write(BoxPanel(x).BoxSetting_Video_encoder, "[" & ListNo & "]" & "VIDEO_ENCODER")
+            INI.Write(BoxPanel(x).BoxSetting_Video_x264Preset, "[" & ListNo & "]" & "VIDEO_PRESET")
+            INI.Write(BoxPanel(x).BoxSetting_Video_x264qsvPreset, "[" & ListNo & "]" & "VIDEO_QSVPRESET")
+            INI.Write(BoxPanel(x).BoxSetting_Video_CommandText, "[" & ListNo & "]" & "VIDEO_COMMAND")
+            INI.Write(BoxPanel(x).BoxSetting_Video_Resolution, "[" & ListNo & "]" & "VIDEO_RESOLUTION")
+            INI.Write(BoxPanel(x).BoxSetting_Video_FrameRate, "[" & ListNo & "]" & "VIDEO_FRAMERATE")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_Video_Mode_Select), "[" & ListNo & "]" & "VIDEO_MODE_SERECT")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_Video_QL), "[" & ListNo & "]" & "VIDEO_QL")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_Video_BitRate), "[" & ListNo & "]" & "VIDEO_BITRATE")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_Video_DeIntelace), "[" & ListNo & "]" & "VIDEO_DEINTELACE")
+            INI.Write(CStr(BoxPanel(x).BoxSetting_VideoAudio_BitRate), "[" & ListNo & "]" & "VIDEOAUDIO_BITRATE")
+            INI.Write(BoxPanel(x).BoxSetting_VideoAudio_Channel, "[" & ListNo & "]" & "VIDEOAUDIO_CHANNEL")
+            INI.Write(BoxPanel(x).BoxSetting_VideoAudio_Frequency, "[" & ListNo & "]" & "VIDEOAUDIO_FREQUENCY")
             INIFileStrEnd.Add("")
         Next
 
