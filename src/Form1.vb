@@ -925,7 +925,7 @@ Public Class Form1
         Dim SpeedStr As String
         Dim AddRef As Integer
         Dim BunBo As String
-        Dim drb2 As String
+        Dim FastCopyCommand As String
         Dim info As ProcessStartInfo
         Dim TimeAttribuyte As System.IO.FileAttributes
         Dim encodeEndWait As Integer
@@ -935,8 +935,8 @@ Public Class Form1
         Dim EncodeForm As String
         Dim vidstr As String
         Dim EncodeTime As String
-        Dim vidst1 As String
-        Dim vidst2 As String
+        Dim EncodeFps As String
+        Dim EncodeEta As String
         Dim CreateFolderCount As Integer
         Dim SizeThread As Thread
 
@@ -1408,25 +1408,25 @@ VerifyRetry:
                             Loop
                         Else
                             If Doing = 1 Then
-                                drb2 = "/cmd=move"
+                                FastCopyCommand = "/cmd=move"
                             Else
-                                drb2 = "/cmd=force_copy"
+                                FastCopyCommand = "/cmd=force_copy"
                             End If
 
-                            drb2 &= " /auto_close /open_window /estimate"
+                            FastCopyCommand &= " /auto_close /open_window /estimate"
                             If verify = 1 Then
-                                drb2 &= " /verify"
+                                FastCopyCommand &= " /verify"
                             End If
 
-                            drb2 = drb2 & " """ & LoadFile & """"
+                            FastCopyCommand = FastCopyCommand & " """ & LoadFile & """"
                             ' FastCopy is given the target folder, not the file name. Success is
                             ' judged only by the expected file existing once the process has
                             ' exited.
-                            drb2 = drb2 & " /to=""" & SaveTempFolderGet & """"
+                            FastCopyCommand = FastCopyCommand & " /to=""" & SaveTempFolderGet & """"
 
                             info = New ProcessStartInfo()
                             info.FileName = Path_prgFolder & "\FastCopy\FastCopy.exe"
-                            info.Arguments = drb2
+                            info.Arguments = FastCopyCommand
                             prc = Process.Start(info)
                             ' The child gets this process's priority class and affinity, so the
                             ' priority and core menus also limit FastCopy.
@@ -1583,8 +1583,8 @@ VerifyRetry:
 
                             EncodeForm = Nothing
                             vidstr = Nothing
-                            vidst1 = Nothing
-                            vidst2 = Nothing
+                            EncodeFps = Nothing
+                            EncodeEta = Nothing
                             EncodeTime = Nothing
 
                             Do
@@ -1595,9 +1595,9 @@ VerifyRetry:
                                 EncodeForm = prc2.StandardOutput.ReadLine()
                                 Try
                                     ' Example: "Encoding: task 1 of 1, 45.67 % (30.12 fps, avg
-                                    ' 28.00 fps, ETA 00h05m12s)" gives EncodeForm "45.67", vidst1
-                                    ' "30.12" and vidst2 "00h05m12s", shown as 00時間05分12秒. Cutting
-                                    ' at the position of "(" minus 4 drops " % (".
+                                    ' 28.00 fps, ETA 00h05m12s)" gives EncodeForm "45.67",
+                                    ' EncodeFps "30.12" and EncodeEta "00h05m12s", shown as
+                                    ' 00時間05分12秒. Cutting at the position of "(" minus 4 drops " % (".
                                     If EncodeForm Like "*,*%*(*fps,*)*" Then
 
                                         vidstr = EncodeForm
@@ -1609,14 +1609,14 @@ VerifyRetry:
 
                                         vidstr = Trim(vidstr)
                                         vidstr = Mid(vidstr, InStr(vidstr, "(") + 1)
-                                        vidst1 = Strings.Left(vidstr, InStr(vidstr, " ") - 1)
-                                        vidst2 = Mid(vidstr, InStrRev(vidstr, " ") + 1)
-                                        vidst2 = Strings.Left(vidst2, Len(vidst2) - 1)
-                                        vidst2 = Replace(vidst2, "h", "時間", 1, -1, CompareMethod.Binary)
-                                        vidst2 = Replace(vidst2, "m", "分", 1, -1, CompareMethod.Binary)
-                                        vidst2 = Replace(vidst2, "s", "秒", 1, -1, CompareMethod.Binary)
+                                        EncodeFps = Strings.Left(vidstr, InStr(vidstr, " ") - 1)
+                                        EncodeEta = Mid(vidstr, InStrRev(vidstr, " ") + 1)
+                                        EncodeEta = Strings.Left(EncodeEta, Len(EncodeEta) - 1)
+                                        EncodeEta = Replace(EncodeEta, "h", "時間", 1, -1, CompareMethod.Binary)
+                                        EncodeEta = Replace(EncodeEta, "m", "分", 1, -1, CompareMethod.Binary)
+                                        EncodeEta = Replace(EncodeEta, "s", "秒", 1, -1, CompareMethod.Binary)
 
-                                        EncodeTime = "残り:約" & vidst2 & " 速度:" & vidst1 & "fps"
+                                        EncodeTime = "残り:約" & EncodeEta & " 速度:" & EncodeFps & "fps"
 
                                     ElseIf EncodeForm Like "*,*%*" Then
 
