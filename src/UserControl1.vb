@@ -387,7 +387,7 @@ Partial Public Class UserControl1
             ColumnPosY = e.Bounds.Top
 
             'Get the Column height
-            ColumnHeight = e.Bounds.Height - 1 - 0
+            ColumnHeight = e.Bounds.Height - 1
 
             'Get the Column width
             If iColumn = 0 Then
@@ -539,9 +539,9 @@ Partial Public Class UserControl1
                     If Form1.Form8Result = 1 Then
 
 
-                        ' CheckBox1 is switched off for the removal and set back to TestThumbCheck
-                        ' afterwards.
-                        Dim TestThumbCheck As Boolean = Form1.CheckBox1.Checked
+                        ' CheckBox1 is switched off for the removal and set back to
+                        ' StartButtonChecked afterwards.
+                        Dim StartButtonChecked As Boolean = Form1.CheckBox1.Checked
                         Form1.CheckBox1.Checked = False
                         ' The handler is called directly so its code runs even when Checked was
                         ' already False and no CheckedChanged event is raised.
@@ -557,7 +557,7 @@ Partial Public Class UserControl1
 
 
                         '前にある→をフォルダ名から削除
-                        Dim loadStr As String = FolderNameChange(CStr(Label_SavePath.Tag), "A") & ListView1_MouseUp_Items(L).SubItems(1).Text
+                        Dim SaveFilePath As String = FolderNameChange(CStr(Label_SavePath.Tag), "A") & ListView1_MouseUp_Items(L).SubItems(1).Text
 
 
                         '行を全消し
@@ -575,7 +575,7 @@ Partial Public Class UserControl1
                         Threading.Thread.Sleep(10)
 
                         '行を全消し終了
-                        Form1.CheckBox1.Checked = TestThumbCheck
+                        Form1.CheckBox1.Checked = StartButtonChecked
                         Call Form1.CheckBox1_CheckedChanged(Nothing, Nothing)
 
                         ' If the partial target is already gone, GetAttributes throws and the
@@ -587,7 +587,7 @@ Partial Public Class UserControl1
                         '完璧に消すには再起呼び出しで回収できる範囲を調査セットにしてもう一度呼び出すべき
                         '結局はプログラム再起動が確実ではある
 
-                        If (System.IO.File.GetAttributes(loadStr) And FileAttributes.Directory) = System.IO.FileAttributes.Directory Then
+                        If (System.IO.File.GetAttributes(SaveFilePath) And FileAttributes.Directory) = System.IO.FileAttributes.Directory Then
                             file_folder = 1  'フォルダの場合
                         Else
                             file_folder = 0  'ファイルの場合
@@ -596,15 +596,15 @@ Partial Public Class UserControl1
 
                         Select Case file_folder
                             Case 0 'ファイルの場合
-                                Call Module1.FileStream.KillFile(loadStr)
+                                Call Module1.FileStream.KillFile(SaveFilePath)
                             Case Else 'フォルダの場合
-                                Call Module1.FileStream.KillFolder(loadStr)
+                                Call Module1.FileStream.KillFolder(SaveFilePath)
                         End Select
 
                     ElseIf Form1.Form8Result = 2 Then
 
 
-                        Dim TestThumbCheck As Boolean = Form1.CheckBox1.Checked
+                        Dim StartButtonChecked As Boolean = Form1.CheckBox1.Checked
                         Form1.CheckBox1.Checked = False
                         Call Form1.CheckBox1_CheckedChanged(Nothing, Nothing)
 
@@ -622,7 +622,7 @@ Partial Public Class UserControl1
 
 
                         Threading.Thread.Sleep(10)
-                        Form1.CheckBox1.Checked = TestThumbCheck
+                        Form1.CheckBox1.Checked = StartButtonChecked
                         Call Form1.CheckBox1_CheckedChanged(Nothing, Nothing)
                     End If
 
