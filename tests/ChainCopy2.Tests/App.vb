@@ -47,11 +47,15 @@ Public Module App
         Loop
     End Sub
 
-    ''' <summary>Waits until a window of the type, with the title if one is given, is shown, and gives it.</summary>
+    ''' <summary>
+    ''' Waits until a window of the type, with the title if one is given, is shown, and gives it.
+    ''' Mono shows a window before its handle is made, and Invoke runs on the calling thread until
+    ''' then, so the window is given once Invoke goes to its own thread.
+    ''' </summary>
     Public Function WaitForForm(Of T As Form)(Optional ByVal Title As String = Nothing) As T
         Dim Found As T = Nothing
         WaitFor(Function()
-                    Found = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso (Title Is Nothing OrElse f.Text = Title))
+                    Found = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso f.InvokeRequired AndAlso (Title Is Nothing OrElse f.Text = Title))
                     Return Found IsNot Nothing
                 End Function, If(Title, GetType(T).Name))
         Return Found
