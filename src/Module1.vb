@@ -95,24 +95,22 @@ Module Module1
     End Sub
 
     ''' <summary>
-    ''' Reverse of CPUSetPriority. The numbers are ProcessPriorityClass values: 64 is Idle, 32 is
-    ''' Normal, 128 is High and 256 is RealTime. BelowNormal, AboveNormal and anything else report
-    ''' 1.
+    ''' Reverse of CPUSetPriority. BelowNormal, AboveNormal and anything else report 1.
     ''' </summary>
     Public Function CPUGetPriority() As Integer
 
         Dim Ret As Integer
-        Dim NowPriority As Integer
+        Dim NowPriority As ProcessPriorityClass
 
-        NowPriority = CInt(System.Diagnostics.Process.GetCurrentProcess.PriorityClass)
+        NowPriority = System.Diagnostics.Process.GetCurrentProcess.PriorityClass
 
-        If NowPriority = 64 Then
+        If NowPriority = ProcessPriorityClass.Idle Then
             Ret = 0
-        ElseIf NowPriority = 32 Then
+        ElseIf NowPriority = ProcessPriorityClass.Normal Then
             Ret = 1
-        ElseIf NowPriority = 128 Then
+        ElseIf NowPriority = ProcessPriorityClass.High Then
             Ret = 2
-        ElseIf NowPriority = 256 Then
+        ElseIf NowPriority = ProcessPriorityClass.RealTime Then
             Ret = 3
         Else
             Ret = 1
