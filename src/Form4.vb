@@ -50,7 +50,7 @@ Public Class Form4
         SetWindowLong(Me.Handle, GWL_EXSTYLE, Window_Info)
         ' With LWA_COLORKEY alone, the alpha argument is ignored. Every pixel still in BackColor
         ' becomes see-through, so only the painted callout shape and the controls show.
-        Dim A As Integer = SetLayeredWindowAttributes(Me.Handle, Temp_Color, 0, LWA_COLORKEY)
+        SetLayeredWindowAttributes(Me.Handle, Temp_Color, 0, LWA_COLORKEY)
 
         Me.SuspendLayout()
 
@@ -178,7 +178,6 @@ Public Class Form4
         Dim sb As SolidBrush
         Dim G As System.Drawing.Graphics = e.Graphics
         Dim Myheigh As Integer
-        Dim fullpoint() As Point
 
         ' Leaves 21 px on the right for the arrow. Its tip at Myright + 20 is Width - 1, the last
         ' visible column.
@@ -197,12 +196,10 @@ Public Class Form4
         pp(5) = New Point(Myright, a - 10)
         pp(6) = New Point(Myright, 0)
 
-        fullpoint = pp
-
         sb = New SolidBrush(Color.Lavender)
-        G.FillPolygon(sb, fullpoint)
+        G.FillPolygon(sb, pp)
         sb.Dispose()
-        G.DrawPolygon(Pens.Black, fullpoint)
+        G.DrawPolygon(Pens.Black, pp)
 
     End Sub
 

@@ -45,25 +45,21 @@ Module Module2
 
         Dim BigIcon As IntPtr
         Dim SmallIcon As IntPtr
-        Dim WorkRet As Integer
 
         Dim Path_File As String
 
         Dim Ret As Bitmap = Nothing
 
-        Path_File = Nothing
-
         Path_File = FolderNameChange(Path_System, "A") & "shell32.dll"
 
         Try
-            WorkRet = ExtractIconEx(Path_File, Send_Index, BigIcon, SmallIcon, 1)
+            ExtractIconEx(Path_File, Send_Index, BigIcon, SmallIcon, 1)
             If BigIcon = 0 AndAlso SmallIcon = 0 Then
                 GoTo ErrorCatch
             Else
                 ' The bitmap is made before the handle is destroyed, so it stays usable afterward.
                 Ret = Icon.FromHandle(SmallIcon).ToBitmap()
-                Dim Size As Size = Ret.Size
-                Dim ret1 As Long = DestroyIcon(SmallIcon)
+                DestroyIcon(SmallIcon)
                 DestroyIcon(BigIcon)
             End If
         Catch
@@ -111,7 +107,6 @@ ErrorCatch:
 
         Dim BigIcon As IntPtr
         Dim SmallIcon As IntPtr
-        Dim WorkRet As Integer
 
         Dim Path_File As String
         Dim MaxDataCount As Integer = 0
@@ -127,7 +122,7 @@ ErrorCatch:
         Try
             Path_File = FolderNameChange(Path_System, "A") & "shell32.dll"
 
-            WorkRet = ExtractIconEx(Path_File, 0, BigIcon, SmallIcon, 1)
+            ExtractIconEx(Path_File, 0, BigIcon, SmallIcon, 1)
             ' Both handles at zero means no icon at that index. Execution continues with the next
             ' scan.
             If BigIcon = 0 AndAlso SmallIcon = 0 Then
@@ -148,7 +143,7 @@ ErrorCatch:
             For i = 1 To 500
                 BigIcon = IntPtr.Zero
                 SmallIcon = IntPtr.Zero
-                WorkRet = ExtractIconEx(Path_File, i, BigIcon, SmallIcon, 1)
+                ExtractIconEx(Path_File, i, BigIcon, SmallIcon, 1)
                 If BigIcon = 0 AndAlso SmallIcon = 0 Then
                     GoTo ErrorCatch2
                 Else
@@ -175,7 +170,7 @@ ErrorCatch2:
             For i = 0 To 20
                 BigIcon = IntPtr.Zero
                 SmallIcon = IntPtr.Zero
-                WorkRet = ExtractIconEx(Path_File, i, BigIcon, SmallIcon, 1)
+                ExtractIconEx(Path_File, i, BigIcon, SmallIcon, 1)
                 If BigIcon = 0 AndAlso SmallIcon = 0 Then
                     GoTo ErrorCatch3
                 Else
@@ -191,15 +186,14 @@ ErrorCatch2:
         End Try
 
 ErrorCatch3:
-        Dim ret1 As Long
         ' Starts at slot 1, so the icon in slot 0 is not added; its handle is destroyed all the
         ' same. Each icon is added before its handle is destroyed.
         For i = 1 To MaxDataCount - 1
             'ここから作成成功
             Form4.ImageList1.Images.Add(SysIconArray(i))
-            ret1 = DestroyIcon(SysIconArray(i).Handle)
+            DestroyIcon(SysIconArray(i).Handle)
         Next
-        If MaxDataCount > 0 Then ret1 = DestroyIcon(SysIconArray(0).Handle)
+        If MaxDataCount > 0 Then DestroyIcon(SysIconArray(0).Handle)
 
     End Sub
 
