@@ -1,4 +1,4 @@
-''' <summary>Jobs 6, 7 and 12: queue on a box, run the chain, see the history.</summary>
+''' <summary>Queue on a box, run the chain, see the history.</summary>
 Public Class CopyTests
     <Fact>
     Public Sub DroppedFileAndFolderAreCopiedWithTheirTimesAndListedInHistory()

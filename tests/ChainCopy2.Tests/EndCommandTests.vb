@@ -1,4 +1,4 @@
-''' <summary>Job 15: the end commands run after the last item of the queue.</summary>
+''' <summary>The end commands run after the last item of the queue.</summary>
 Public Class EndCommandTests
     Private Shared Function Command(ByVal Flag As String, ByVal Kind As String, ByVal Argument As String) As String
         Return Flag & "|=|" & Kind & "|=|" & Argument

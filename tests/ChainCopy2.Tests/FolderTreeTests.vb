@@ -1,4 +1,4 @@
-''' <summary>Jobs 3, 4 and 5: a box's destination through the folder tree Form4, or a dropped folder.</summary>
+''' <summary>A box's destination through the folder tree Form4, or a dropped folder.</summary>
 Public Class FolderTreeTests
     ''' <summary>Clicks a tree node as the user does, through the tree's own click handler.</summary>
     Private Shared Sub ClickNode(ByVal Tree As ChainCopy2.Form4, ByVal Node As TreeNode)

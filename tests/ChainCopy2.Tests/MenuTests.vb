@@ -1,4 +1,4 @@
-''' <summary>Jobs 16, 17 and 18: the timer, the system menu and the border.</summary>
+''' <summary>The timer, the system menu and the border.</summary>
 Public Class MenuTests
     <Fact>
     Public Sub TimerStartsTheQueueAfterTheWaitTextThatIsNoTimeKeepsTheEarlierWaitAndANewAnswerReplacesIt()

@@ -1,4 +1,4 @@
-''' <summary>Jobs 8 and 11: the overwrite question Form5, clearing and aborting through Form8.</summary>
+''' <summary>The overwrite question Form5, clearing and aborting through Form8.</summary>
 Public Class QueueTests
     Private Shared Sub Answer(Of T As Form)(ByVal Pick As Func(Of T, Button), Optional ByVal ForTheRest As Boolean = False)
         Dim Dialog As T = WaitForForm(Of T)()

@@ -1,4 +1,4 @@
-''' <summary>Job 14: program settings in Form2.</summary>
+''' <summary>Program settings in Form2.</summary>
 Public Class SettingsTests
     <Fact>
     Public Sub Form2OkRebuildsTheGridKeepingQueuesAndSetsFastCopyOpacityAndEndCommandsItCanRun()

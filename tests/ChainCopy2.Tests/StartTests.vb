@@ -1,4 +1,4 @@
-''' <summary>Jobs 1 and 2: the start reads back what the close saved.</summary>
+''' <summary>The start reads back what the close saved.</summary>
 Public Class StartTests
     <Fact>
     Public Sub StartShowsTheSavedSettingsAndCloseWritesThemBack()
@@ -50,7 +50,7 @@ Public Class StartTests
     End Sub
 End Class
 
-''' <summary>Job 1 on a first start: no INI gives each field's own default.</summary>
+''' <summary>A first start: no INI gives each field's own default.</summary>
 Public Class FirstStartTests
     <Fact>
     Public Sub StartWithoutIniGivesTheDefaults()

@@ -1,4 +1,4 @@
-''' <summary>Jobs 13, 9 and 10: box settings (Form3, Form6), encoding with HandBrakeCLI, FastCopy.</summary>
+''' <summary>Box settings (Form3, Form6), encoding with HandBrakeCLI, FastCopy.</summary>
 Public Class ToolTests
     <Fact>
     Public Sub Form3MoveMakesTheNextRunMoveAndCancelChangesNothing()
