@@ -412,7 +412,7 @@ Public Class Form1
         If BackMostOn <> 0 Then
             If m.Msg = &H47 Then
                 Me.SendToBack()
-                m.Result = New IntPtr(0)
+                m.Result = IntPtr.Zero
             Else
                 MyBase.WndProc(m)
             End If

@@ -54,7 +54,7 @@ Module Module2
 
         Try
             ExtractIconEx(Path_File, Send_Index, BigIcon, SmallIcon, 1)
-            If BigIcon = 0 AndAlso SmallIcon = 0 Then
+            If BigIcon = IntPtr.Zero AndAlso SmallIcon = IntPtr.Zero Then
                 GoTo ErrorCatch
             Else
                 ' The bitmap is made before the handle is destroyed, so it stays usable afterward.
@@ -125,7 +125,7 @@ ErrorCatch:
             ExtractIconEx(Path_File, 0, BigIcon, SmallIcon, 1)
             ' Both handles at zero means no icon at that index. Execution continues with the next
             ' scan.
-            If BigIcon = 0 AndAlso SmallIcon = 0 Then
+            If BigIcon = IntPtr.Zero AndAlso SmallIcon = IntPtr.Zero Then
                 GoTo ErrorCatch
             Else
                 DestroyIcon(BigIcon)
@@ -144,7 +144,7 @@ ErrorCatch:
                 BigIcon = IntPtr.Zero
                 SmallIcon = IntPtr.Zero
                 ExtractIconEx(Path_File, i, BigIcon, SmallIcon, 1)
-                If BigIcon = 0 AndAlso SmallIcon = 0 Then
+                If BigIcon = IntPtr.Zero AndAlso SmallIcon = IntPtr.Zero Then
                     GoTo ErrorCatch2
                 Else
                     DestroyIcon(BigIcon)
@@ -171,7 +171,7 @@ ErrorCatch2:
                 BigIcon = IntPtr.Zero
                 SmallIcon = IntPtr.Zero
                 ExtractIconEx(Path_File, i, BigIcon, SmallIcon, 1)
-                If BigIcon = 0 AndAlso SmallIcon = 0 Then
+                If BigIcon = IntPtr.Zero AndAlso SmallIcon = IntPtr.Zero Then
                     GoTo ErrorCatch3
                 Else
                     DestroyIcon(BigIcon)
